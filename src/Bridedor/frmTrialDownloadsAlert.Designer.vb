@@ -1,0 +1,99 @@
+Imports Nevron.UI.WinForm.Controls
+Namespace Bridedor
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmTrialDownloadsAlert
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.btnContinueTrial = New Nevron.UI.WinForm.Controls.NButton()
+        Me.btnBuyNow = New Nevron.UI.WinForm.Controls.NButton()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.SuspendLayout()
+        '
+        'btnContinueTrial
+        '
+        Me.btnContinueTrial.ButtonProperties.ShowFocusRect = False
+        Me.btnContinueTrial.Font = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnContinueTrial.Location = New System.Drawing.Point(185, 108)
+        Me.btnContinueTrial.Name = "btnContinueTrial"
+        Me.btnContinueTrial.Palette.Scheme = Nevron.UI.WinForm.Controls.ColorScheme.Office2007Black
+        Me.btnContinueTrial.Size = New System.Drawing.Size(97, 27)
+        Me.btnContinueTrial.TabIndex = 219
+        Me.btnContinueTrial.Text = "Continue Trial"
+        Me.btnContinueTrial.UseVisualStyleBackColor = False
+        '
+        'btnBuyNow
+        '
+        Me.btnBuyNow.ButtonProperties.ShowFocusRect = False
+        Me.btnBuyNow.Font = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnBuyNow.Location = New System.Drawing.Point(82, 108)
+        Me.btnBuyNow.Name = "btnBuyNow"
+        Me.btnBuyNow.Palette.Scheme = Nevron.UI.WinForm.Controls.ColorScheme.Office2007Black
+        Me.btnBuyNow.Size = New System.Drawing.Size(97, 27)
+        Me.btnBuyNow.TabIndex = 217
+        Me.btnBuyNow.Text = "Buy Now"
+        Me.btnBuyNow.UseVisualStyleBackColor = False
+        '
+        'Label2
+        '
+        Me.Label2.Font = New System.Drawing.Font("Arial", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label2.Location = New System.Drawing.Point(9, 25)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(348, 23)
+        Me.Label2.TabIndex = 216
+        Me.Label2.Text = "The trial limits you to 5 downloads at a time."
+        Me.Label2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'Label1
+        '
+        Me.Label1.Font = New System.Drawing.Font("Arial", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label1.Location = New System.Drawing.Point(12, 59)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(343, 23)
+        Me.Label1.TabIndex = 220
+        Me.Label1.Text = "To download more, please buy a license below."
+        Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'frmTrialDownloadsAlert
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(367, 161)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.btnContinueTrial)
+        Me.Controls.Add(Me.btnBuyNow)
+        Me.Controls.Add(Me.Label2)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
+        Me.Name = "frmTrialDownloadsAlert"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Trial"
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents btnContinueTrial As Nevron.UI.WinForm.Controls.NButton
+    Friend WithEvents btnBuyNow As Nevron.UI.WinForm.Controls.NButton
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+End Class
+End Namespace
