@@ -212,6 +212,10 @@ Public Class frmActivateLicense
 
     End Function
 
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+        Close()
+    End Sub
+
     Private Sub tmrActivate_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrActivate.Tick
         Me.txtLicenceKey.Focus()
         tmrActivate.Enabled = False

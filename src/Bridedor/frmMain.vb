@@ -93,7 +93,7 @@ Public Class frmMain
 
         Me.NTabControl1.SelectedIndex = 0
 
-        Dim frmLoading As New frmLoading
+        Dim frmLoading As New App.Licensing.LoadingForm
         frmLoading.Show()
 
         ' The update check comes before the licence check, and it can end the process.

@@ -216,7 +216,7 @@ Again:
             Dim FSread As New FileStream(sOldFilePath, FileMode.Open)
             Dim FSwrite As New FileStream(sNewFilePath, FileMode.Create)
             Dim RMCrypto As New System.Security.Cryptography.RijndaelManaged()
-            Dim CSread As New System.Security.Cryptography.CryptoStream(FSread, RMCrypto.CreateDecryptor(key, key), Security.Cryptography.CryptoStreamMode.Read)
+            Dim CSread As New System.Security.Cryptography.CryptoStream(FSread, RMCrypto.CreateDecryptor(key, key), System.Security.Cryptography.CryptoStreamMode.Read)
             Dim data As Integer
             Do
                 data = CSread.ReadByte

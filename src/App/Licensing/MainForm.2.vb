@@ -79,7 +79,7 @@ Partial Public Class MainForm
     ''' arrive through the Application.DoEvents calls in its waiting loops, and stopping works only
     ''' through blnStopped.
     ''' </summary>
-    Private Sub btnStart_Click(sender As Object, e As EventArgs)
+    Private Sub btnStart_Click(sender As Object, e As EventArgs) Handles btnStart.Click
         If btnStart.Text.StartsWith(StringTable.CachedText272()) Then
             Trace.TraceInformation(StringTable.CachedText273())
 
@@ -569,6 +569,123 @@ GETLASTID:
     Private Function IsFollowersOrFollowingPage() As Boolean
         If InStr(webView1.Url.ToString, StringTable.CachedText409(), CompareMethod.Text) > 0 Or InStr(webView1.Url.ToString, StringTable.CachedText410(), CompareMethod.Text) > 0 Then Return True
     End Function
+
+    ''' <summary>
+    ''' The search is case-insensitive. An empty search text or any error gives False. The last two
+    ''' arguments are not used: callers pass them empty.
+    ''' </summary>
+    Private Function TextExists(ByVal strFindText As String, ByVal blnCheckHTML As Boolean, ByVal strFrameName As String, ByVal objElement As Object) As Boolean
+        Try
+            TextExists = False
+
+            If strFindText = "" Then Exit Function
+
+            Dim strPageText As String
+            If blnCheckHTML Then
+                strPageText = webView1.GetHtml
+            Else
+                strPageText = webView1.GetText
+            End If
+
+            If InStr(1, strPageText, strFindText, CompareMethod.Text) > 0 Then TextExists = True
+
+        Catch ex As Exception
+            TextExists = False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Collects pin links from the current page, adding only those that come after the link added
+    ''' last time; strPrevGatheredID holds that link between calls. Each entry is built as
+    ''' "href,repins,likes,x", which AddIDToList turns into "ID,repins,likes,x".
+    ''' </summary>
+    Private Sub GetLinks(ByRef intListCounter As Integer)
+        Trace.TraceInformation("GETLINKS BEGIN")
+
+        Dim strDesired As String
+        Dim hdoc = New HtmlAgilityPack.HtmlDocument
+        Dim blnNoNewLinks As Boolean = False
+        Dim intCurIDs As Integer = arrIDs.Count
+
+        hdoc.LoadHtml(webView1.GetHtml)
+
+        If hdoc.DocumentNode.SelectNodes("//a[contains(@class,'pinImageWrapper')]") IsNot Nothing Then
+            For Each nodePost As HtmlAgilityPack.HtmlNode In hdoc.DocumentNode.SelectNodes("//a[contains(@class,'pinImageWrapper')]")
+
+                strDesired = nodePost.GetAttributeValue("href", "")
+
+                If strPrevGatheredID = "" Then
+                    strPrevGatheredID = strDesired
+                    blnNoNewLinks = True
+                ElseIf strPrevGatheredID = strDesired Then
+                    blnNoNewLinks = True
+                    Continue For
+                ElseIf blnNoNewLinks = False Then
+                    Continue For
+                End If
+
+                strPrevGatheredID = strDesired
+
+                Dim strLikes, strRepins As String
+                Try
+                    ' The counts sit three levels above the image link; a missing count is 0.
+                    strLikes = nodePost.ParentNode.ParentNode.ParentNode.SelectNodes(".//em[contains(@class,'likeCountSmall')]")(0).InnerText.Trim
+                Catch
+                    strLikes = 0
+                End Try
+
+                Try
+                    strRepins = nodePost.ParentNode.ParentNode.ParentNode.SelectNodes(".//em[contains(@class,'repinCountSmall')]")(0).InnerText.Trim
+                Catch
+                    strRepins = 0
+                End Try
+
+                AddIDToList(strDesired & "," & strRepins & "," & strLikes & ",x")
+
+                Application.DoEvents()
+                Threading.Thread.Sleep(5)
+            Next
+        End If
+
+        ' Gathering stops on exactly the third call that adds nothing, and only on a search URL.
+        If arrIDs.Count = intCurIDs Then
+            Trace.TraceInformation("NO NEW IDS FOUND")
+            intSuccessiveNoNewIDsFound += 1
+
+            If intSuccessiveNoNewIDsFound = 3 And InStr(webView1.Url, "/search/", CompareMethod.Text) > 0 Then
+                txtLog.AppendText(vbNewLine & "Reached end of Pinterest search results")
+                blnStopGathering = True
+            End If
+        End If
+    End Sub
+
+    Private Function AddIDToList(ByVal strID As String) As Boolean
+        'make sure the string is a pin link
+        If strID.Contains("/pin/") = False Then Return False
+
+        ' Everything up to and including the host is dropped.
+        If InStr(strID, "pinterest.com", CompareMethod.Text) > 0 Then strID = Mid(strID, InStr(strID, "pinterest.com", CompareMethod.Text) + 13)
+
+        ' Every slash is removed, so "/pin/12345/,3,10,x" becomes "12345,3,10,x".
+        strID = Replace(strID, "/pin", "")
+        strID = Replace(strID, "/", "")
+
+        If Not arrIDs.Contains(strID) Then
+            arrIDs.Add(strID)
+        Else
+            Trace.TraceInformation("Already gathered")
+        End If
+
+        Return True
+    End Function
+
+    Private Sub CheckPaused()
+        ' Polls every 300 ms while keeping the window responsive.
+        Do While blnPaused = True
+            Application.DoEvents()
+            Threading.Thread.Sleep(300)
+        Loop
+    End Sub
 
 
 End Class

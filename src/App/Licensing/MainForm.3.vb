@@ -586,7 +586,7 @@ Reload:
                         Loop
 
                         ' Get stats
-                        likes = GetRepins(arrIDs(intLoops).ToString.Split(",")(0).ToString)
+                        likes = GetPinLikes()
                     End If
 
                     Try
@@ -642,6 +642,119 @@ NextPin:
         Else
             Return 0
         End If
+    End Function
+
+    ''' <summary>
+    ''' Stores the entries ("ID,repins,likes,x") in Pins and leaves arrIDs holding the plain IDs,
+    ''' most repins first when chkSortResultsByRepins is checked, else most likes first. Blank
+    ''' entries are pins to skip and are left out.
+    ''' </summary>
+    Private Sub SortPins()
+        Dim strFields() As String
+
+        NProgressBar1.Properties.Value = 0
+
+        For c = 0 To arrIDs.Count - 1
+            If blnStopped = True Then Exit For
+            If NProgressBar1.Properties.Value < NProgressBar1.Properties.Maximum Then
+                NProgressBar1.Properties.Text = "Sorting pins " & c + 1 & "/" & arrIDs.Count
+                NProgressBar1.Properties.Value = c
+            End If
+
+            Application.DoEvents()
+
+            If arrIDs(c).ToString = System.String.Empty Then Continue For
+            strFields = arrIDs(c).ToString.Split(",")
+
+            ' Val gives 0 for a missing count.
+            Dim cmd As SQLite.SQLiteCommand = conn.CreateCommand
+            cmd.CommandText = "INSERT INTO Pins (ID, Likes, Repins) values(@ID, @Likes, @Repins)"
+            cmd.Parameters.AddWithValue("@ID", strFields(0))
+            cmd.Parameters.AddWithValue("@Likes", CLng(Val(strFields(2))))
+            cmd.Parameters.AddWithValue("@Repins", CLng(Val(strFields(1))))
+            cmd.ExecuteNonQuery()
+            cmd.Dispose()
+        Next
+
+        If chkSortResultsByRepins.Checked Then
+            arrIDs = DBFillArrayList("Pins", "ID", "ORDER BY Repins DESC")
+        Else
+            arrIDs = DBFillArrayList("Pins", "ID", "ORDER BY Likes DESC")
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The download runs on bwGeneral while this thread keeps pumping messages until it finishes.
+    ''' Download errors are only traced, so callers check whether the file exists.
+    ''' </summary>
+    Private Sub DownloadFile(ByVal strURL As String, ByVal strTargetFilename As String)
+        Dim strEvent(2) As String
+
+        strEvent(0) = "DownloadFile"
+        strEvent(1) = strURL
+        strEvent(2) = strTargetFilename
+
+        bwGeneral.RunWorkerAsync(strEvent)
+
+        While bwGeneral.IsBusy
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+    End Sub
+
+    ''' <summary>
+    ''' e.Argument is a string array whose first element names the job: the error report that
+    ''' GenerateError asks for, or "DownloadFile" with a URL and a target path.
+    ''' </summary>
+    Private Sub bwGeneral_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bwGeneral.DoWork
+        If e.Argument(0) = StringTable.CachedText264() Then
+            ' The old session files are deleted first, so the check below reflects only this attempt.
+            If File.Exists(strProgramDataFolder & "\sessiondata.glp") Then File.Delete(strProgramDataFolder & "\sessiondata.glp")
+            If File.Exists(strProgramDataFolder & "\sessiondata.glf") Then File.Delete(strProgramDataFolder & "\sessiondata.glf")
+
+            Try
+                Dim Packager As New Gibraltar.Agent.Packager
+                Packager.SendToFile(Gibraltar.Agent.SessionCriteria.ActiveSession, True, strProgramDataFolder & "\sessiondata")
+            Catch ex As Exception
+                Trace.TraceInformation("ERROR GENERATING LOG FILE! " & ex.Message)
+            End Try
+
+            ' If no packaged file was written, the most recent local log file is copied in its place.
+            If Not File.Exists(strProgramDataFolder & "\sessiondata.glp") Then
+                Try
+                    Dim strLogFolder As String = System.Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\Gibraltar\Local Logs"
+                    If Directory.Exists(strLogFolder) Then File.Copy(GetLastUpdatedFileInDirectory(New DirectoryInfo(strLogFolder)).FullName, strProgramDataFolder & "\sessiondata.glf")
+                Catch
+                End Try
+            End If
+        ElseIf e.Argument(0) = "DownloadFile" Then
+            Dim dl As New System.Net.WebClient
+
+            Trace.TraceInformation(e.Argument(2))
+            Try
+                dl.DownloadFile(e.Argument(1), e.Argument(2))
+            Catch ex As Exception
+                Trace.TraceInformation("ERROR DOWNLOADING: " & ex.Message)
+            End Try
+
+            dl.Dispose()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The most recently accessed file whose name contains both "bridedor" and "glf", ignoring
+    ''' case, or Nothing when none does.
+    ''' </summary>
+    Private Function GetLastUpdatedFileInDirectory(ByVal directoryInfo As DirectoryInfo) As FileInfo
+        Dim lastUpdateTime = New DateTime
+        Dim lastUpdatedFile As FileInfo = Nothing
+        For Each currentFile As FileInfo In directoryInfo.GetFiles
+            If currentFile.LastAccessTime > lastUpdateTime And LCase(currentFile.Name).Contains("bridedor") And LCase(currentFile.Name).Contains("glf") Then
+                lastUpdatedFile = currentFile
+                lastUpdateTime = currentFile.LastAccessTime
+            End If
+        Next
+        Return lastUpdatedFile
     End Function
 
 End Class

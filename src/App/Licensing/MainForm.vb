@@ -13,7 +13,7 @@ Partial Public Class MainForm
     Private hDocBWResult As HtmlAgilityPack.HtmlDocument
     Private intSuccessiveNoNewIDsFound As Integer
     Private strPrevGatheredID As String
-    Private arrIDs As ArrayList
+    Private arrIDs As New ArrayList
     Private _windowFocus As Bridedor.SendKeys.WINFOCUS
     Private blnStopGathering As Boolean
     Private _isRegistered As Boolean
@@ -129,7 +129,7 @@ Partial Public Class MainForm
         chkSkipVideos.Checked = My.Settings.chkSkipVideos
     End Sub
 
-    Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         AddHandler Gibraltar.Agent.Log.MessageAlert, AddressOf Log_MessageAlert
         AddHandler Gibraltar.Agent.Log.Initializing, AddressOf Log_Initializing
 
@@ -348,6 +348,173 @@ Partial Public Class MainForm
 
     End Sub
 
+    Private Sub CheckUpdateAvailable()
+        Try
+            Dim strLatestVersion As String
+
+            'Check if update is available, and execute if needed.
+            Dim ver As New System.Version(Application.ProductVersion)
+            strThisVersion = ver.Major & "." & ver.Minor & "." & ver.Build
+
+            strLatestVersion = readHtmlPage("http://www.vendor.example/updates.php", False)
+            Trace.TraceInformation("strThisVersion: " & strThisVersion)
+            Trace.TraceInformation("strLatestVersion: " & strLatestVersion)
+
+            strLatestVersion = GetStringPart(strLatestVersion, " ", "URL", False)
+
+            ' Versions are compared as digit strings with the dots removed, so 1.2.3 becomes 123. If
+            ' either value is not numeric, no update is assumed.
+            strThisVersion = Replace(strThisVersion, ".", "")
+            strLatestVersion = Replace(strLatestVersion, ".", "")
+
+            Try
+                blnUpdateAvailable = CInt(strThisVersion) < CInt(strLatestVersion)
+            Catch ex As Exception
+                blnUpdateAvailable = False
+            End Try
+
+            Trace.TraceInformation("UPDATE AVAILABLE: " & blnUpdateAvailable)
+
+            If blnUpdateAvailable = True Then
+                Dim blnDisabled = CheckBlocked()
+                DoCheckForUpdates(True, blnDisabled)
+            End If
+        Catch ex As Exception
+            Trace.TraceInformation("ERROR CHECKING FOR UPDATE!!!!")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The server returns the running version string when that version is blocked. On that path the
+    ''' process ends, either on Cancel or inside DoCheckForUpdates, so this function only ever
+    ''' returns False.
+    ''' </summary>
+    Private Function CheckBlocked() As Boolean
+        Dim o As New System.Version(Application.ProductVersion)
+        strBVersion = o.Major & "." & o.Minor & "." & o.Build
+
+        strBServerString = readHtmlPage("http://www.vendor.example/blocked.php?version=" & strBVersion, False)
+
+        Trace.TraceInformation("BLOCK - " & strBVersion & " - " & strBServerString)
+
+        If strBServerString = strBVersion Then
+            Dim intA = MsgBox("Your current version of Bridedor is severely outdated, press OK to update.", MsgBoxStyle.OkCancel, "Update")
+            If intA = vbCancel Then
+                End
+            Else
+                DoCheckForUpdates(True, True)
+            End If
+        Else
+            Return False
+        End If
+    End Function
+
+    Private Sub DoCheckForUpdates(Optional ByVal blnCheckImmediately As Boolean = False, Optional ByVal blnDisabled As Boolean = False)
+        Dim frmU As New frmUpdate
+        frmU.blnOnlyShowPrompt = blnCheckImmediately
+        frmU.blnForceUpdate = blnDisabled
+        frmU.ShowDialog()
+        ' End stops the process at once, so FormClosing does not run and settings are not saved.
+        If frmU.blnShutDown Or blnDisabled Then End
+    End Sub
+
+    Private Sub DoTrialStuff()
+        _isRegistered = GetReg()
+        Trace.TraceInformation("_isRegistered: " & _isRegistered)
+        If _isRegistered = False Then
+            Dim frmTrial As New TrialDialog
+            frmTrial.ShowDialog()
+        End If
+        LicenseInformationToolStripMenuItem.Visible = False
+    End Sub
+
+    ''' <summary>
+    ''' The key is read from settings, or else from the first line of unins000.bak in the program
+    ''' data folder, and then saved to settings. The licence server must then answer for this key
+    ''' with this computer's ID, Disabled 0 and a numeric ID.
+    ''' </summary>
+    Private Function GetReg() As Boolean
+        Try
+            If My.Settings.strLicenceKey = "" Then
+                If Trim(IO.File.ReadAllLines(strProgramDataFolder & "\unins000.bak")(0)) = "" Then
+                    _isRegistered = False
+                    Return False
+                End If
+
+                My.Settings.strLicenceKey = Trim(IO.File.ReadAllLines(strProgramDataFolder & "\unins000.bak")(0))
+                My.Settings.Save()
+            End If
+        Catch ex As Exception
+            _isRegistered = False
+            Trace.TraceInformation("GR6 - " & ex.Message)
+        End Try
+
+        Dim strServerString As String
+        Dim strLicenceKey As String = My.Settings.strLicenceKey
+        Dim intCC As Integer = 0
+
+        If strLicenceKey = "" Then
+            _isRegistered = False
+            Return False
+        End If
+
+        strComputerID = GetComputerID()
+
+        ' "call failed", "not found" and "timed out" are retried one second apart. The message
+        ' appears from the fifth attempt on.
+        Do
+            strServerString = readHtmlPage("http://www.vendor.example/getregdetails.php?key=" & strLicenceKey, False)
+
+            Trace.TraceInformation("strServerString: " & strServerString)
+
+            intCC += 1
+
+            If strServerString = "call failed" Or strServerString = "not found" Or strServerString = "timed out" Then
+                WaitSeconds(1)
+                If intCC >= 5 Then
+                    MsgBox("Could not connect to the server, please check your connection, firewall or proxy and try again.")
+                    _isRegistered = False
+                    Me.Close()
+                End If
+            End If
+        Loop While strServerString = "call failed" Or strServerString = "not found" Or strServerString = "timed out"
+
+        If strServerString = "" Then
+            _isRegistered = False
+            Return _isRegistered
+        End If
+
+        ' The licence holds only on the computer whose ID the server returned, compared without
+        ' regard to case.
+        If LCase(GetStringPart(strServerString, "CPUID: ", ",", False)) <> LCase(strComputerID) Then
+            _isRegistered = False
+            Return _isRegistered
+        End If
+
+        If GetStringPart(strServerString, "Disabled: ", ",", False) <> "0" Then
+            _isRegistered = False
+            Return _isRegistered
+        End If
+
+        _isRegistered = IsNumeric(GetStringPart(strServerString, "ID: ", ",", False))
+        Return _isRegistered
+    End Function
+
+    Private Sub Log_Initializing(sender As Object, e As Gibraltar.Agent.LogInitializingEventArgs)
+        e.Configuration.Listener.ReportErrorsToUser = False
+    End Sub
+
+    Private Sub Log_MessageAlert(sender As Object, e As Gibraltar.Agent.LogMessageAlertEventArgs)
+        ' Lower severity values are more severe, so this reacts to Error and Critical. It is
+        ' skipped while a debugger is attached.
+        If (Not Debugger.IsAttached) And e.TopSeverity <= Gibraltar.Agent.LogMessageSeverity.Error Then
+            SaveSettings()
+            GenerateError(False)
+            Gibraltar.Agent.Log.EndSession("Application exiting.")
+            Call KillApp()
+        End If
+    End Sub
+
     Private Sub CreateBrowser()
         Trace.TraceInformation("Creating Browser")
         browserEngine = Engine.Create("Pinterest Downloader")
@@ -420,6 +587,143 @@ Partial Public Class MainForm
         ' This handler only ever sets the flag to True. Code that waits on it must clear it before
         ' starting the next download, or it will see the previous completion.
         blnGlobal_DownloadCompleted = True
+    End Sub
+
+    Private Sub WebView1_BeforeNavigate(sender As Object, e As EO.WebBrowser.BeforeNavigateEventArgs)
+        ' about:blank is used between pages, so it is kept out of the status bar.
+        If e.NewUrl = "about:blank" Then Exit Sub
+        ToolStripStatusLabel1.Text = "Connecting To: " & e.NewUrl
+    End Sub
+
+    Private Sub WebView1_LoadComplete(sender As Object, e As EO.WebBrowser.LoadCompletedEventArgs)
+        ' The blank page has no address, so the address box keeps the last real one.
+        If webView1.Url <> "" Then txtURL.Text = webView1.Url
+    End Sub
+
+    Private Sub WebView1_IsLoadingChanged(sender As Object, e As EventArgs)
+        If Not webView1.IsLoading Then ToolStripStatusLabel1.Text = "Done"
+    End Sub
+
+    Private Sub WebView1_LoadFailed(sender As Object, e As EO.WebBrowser.LoadFailedEventArgs)
+        Trace.TraceInformation("Failed to load " & e.Url & ": " & e.ErrorMessage)
+        ToolStripStatusLabel1.Text = "Failed to load: " & e.Url
+    End Sub
+
+    Private Sub WebView1_closed(sender As Object, e As EO.WebBrowser.WebViewClosedEventArgs)
+        Trace.TraceInformation("Browser closed")
+    End Sub
+
+    Private Sub WebView1_CertificateError(sender As Object, e As EO.WebBrowser.CertificateErrorEventArgs)
+        Trace.TraceInformation("Certificate error: " & e.Url)
+    End Sub
+
+    ''' <summary>
+    ''' Pages that ask for a new window are opened in this view.
+    ''' </summary>
+    Private Sub WebView1_NewWindow(sender As Object, e As EO.WebBrowser.NewWindowEventArgs)
+        webView1.LoadUrl(e.TargetUrl)
+    End Sub
+
+    Private Sub btnNavHome_Click(sender As Object, e As EventArgs) Handles btnNavHome.Click
+        webView1.LoadUrl("https://www.pinterest.com/")
+    End Sub
+
+    Private Sub btnNavBack_Click(sender As Object, e As EventArgs) Handles btnNavBack.Click
+        webView1.GoBack()
+    End Sub
+
+    Private Sub btnNavForward_Click(sender As Object, e As EventArgs) Handles btnNavForward.Click
+        webView1.GoForward()
+    End Sub
+
+    Private Sub btnNavGo_Click(sender As Object, e As EventArgs) Handles btnNavGo.Click
+        webView1.LoadUrl(txtURL.Text.Trim)
+    End Sub
+
+    Private Sub btnNavRefresh_Click(sender As Object, e As EventArgs) Handles btnNavRefresh.Click
+        webView1.Reload()
+    End Sub
+
+    Private Sub btnBrowseFolder_Click(sender As Object, e As EventArgs) Handles btnBrowseFolder.Click
+        If FolderBrowserDialog1.ShowDialog = Windows.Forms.DialogResult.Cancel Then Exit Sub
+
+        txtDestinationFolder.Text = FolderBrowserDialog1.SelectedPath
+    End Sub
+
+    ''' <summary>
+    ''' RestoreSettings fires this handler only when the saved value differs from the current one.
+    ''' </summary>
+    Private Sub chkDisableBrowserImages_CheckedChanged(sender As Object, e As EventArgs) Handles chkDisableBrowserImages.CheckedChanged
+        My.Settings.chkDisableBrowserImages = chkDisableBrowserImages.Checked
+
+        Dim bo As New BrowserOptions()
+        bo.AllowJavaScript = True
+        bo.LoadImages = Not chkDisableBrowserImages.Checked
+        browserEngine.Options.SetDefaultBrowserOptions(bo)
+
+        My.Settings.Save()
+    End Sub
+
+    Private Sub txtAnalyzeAmount_Leave(sender As Object, e As EventArgs) Handles txtAnalyzeAmount.Leave
+        ' This only warns. Values above 1000 are still accepted.
+        If IsNumeric(txtAnalyzeAmount.Text) AndAlso CDbl(txtAnalyzeAmount.Text) > 1000 Then
+            MsgBox("Loading a large number of images may cause Pindownload to become unstable, slow down or crash." & vbNewLine & vbNewLine &
+                   "If you experience any problems, try a lower number.")
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Unlicensed users are held to 5 downloads, and a value that is not numeric is also reset to 5.
+    ''' </summary>
+    Private Sub txtDownloadAmount_Leave(sender As Object, e As EventArgs) Handles txtDownloadAmount.Leave
+        If Not _isRegistered Then
+            If IsNumeric(txtDownloadAmount.Text) Then
+                If CInt(txtDownloadAmount.Text) > 5 Then
+                    Dim frmT As New frmTrialDownloadsAlert
+                    frmT.ShowDialog()
+                    txtDownloadAmount.Text = "5"
+                End If
+            Else
+                txtDownloadAmount.Text = "5"
+            End If
+        End If
+    End Sub
+
+    Private Sub DownloadSettingsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DownloadSettingsToolStripMenuItem.Click
+        Dim frmSettings As New SettingsForm
+        frmSettings.ShowDialog()
+    End Sub
+
+    Private Sub ExitToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ExitToolStripMenuItem.Click
+        Me.Close()
+    End Sub
+
+    Private Sub frmMain_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        ' Settings are saved before the database connection is closed.
+        SaveSettings()
+        conn.Close()
+
+        KillApp()
+    End Sub
+
+    Private Sub CheckForUpdatesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CheckForUpdatesToolStripMenuItem.Click
+        DoCheckForUpdates(True, False)
+    End Sub
+
+    Private Sub GenerateDebugFilesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles GenerateDebugFilesToolStripMenuItem.Click
+        SaveSettings()
+
+        GenerateError(True)
+    End Sub
+
+    Private Sub BuyNowToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles BuyNowToolStripMenuItem.Click
+        Process.Start("http://www.vendor.example/pricing.html")
+    End Sub
+
+    Private Sub ClearCookiesAndTemporaryFilesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ClearCookiesAndTemporaryFilesToolStripMenuItem.Click
+        ' Empties the browser engine's cache folder.
+        If IO.Directory.Exists(browserEngine.Options.CachePath) Then IO.Directory.Delete(browserEngine.Options.CachePath, True)
+        IO.Directory.CreateDirectory(browserEngine.Options.CachePath)
     End Sub
 
 End Class

@@ -17,7 +17,7 @@ Public Class TrialDialog
     Private Sub btnActivate_Click(sender As Object, e As EventArgs) Handles btnActivate.Click
         Trace.TraceInformation("User clicked Activate")
 
-        Dim frmActivate As ActivateLicenseForm = New ActivateLicenseForm()
+        Dim frmActivate As Bridedor.frmActivateLicense = New Bridedor.frmActivateLicense()
         ' ShowDialog blocks until the activation form closes.
         frmActivate.ShowDialog()
     End Sub

@@ -1,0 +1,27 @@
+Imports System.Data.SQLite
+Imports Bridedor
+
+Public Class DatabaseTests
+
+    <Fact>
+    Public Sub UpdateApp_creates_the_schema_on_a_new_database_and_upgrades_only_once()
+        Dim strFile As String = Path.GetTempFileName()
+        conn = New SQLiteConnection("Data Source=" & strFile)
+        conn.Open()
+        Try
+            UpdateApp()
+            Assert.Equal(2, DBGetVersion())
+            DBGeneralNonQuery("INSERT INTO Pins (ID, Likes, Repins) VALUES ('1', 2, 3)")
+
+            UpdateApp()
+
+            Assert.Equal(2, DBGetVersion())
+            Assert.Equal(1, DBEntryCount("Pins", "ID", ""))
+            Assert.Equal(0, DBEntryCount("tblJobsItems", "tblJobsItems", ""))
+        Finally
+            conn.Close()
+            File.Delete(strFile)
+        End Try
+    End Sub
+
+End Class
