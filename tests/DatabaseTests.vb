@@ -6,6 +6,7 @@ Public Class DatabaseTests
     <Fact>
     Public Sub UpdateApp_creates_the_schema_on_a_new_database_and_upgrades_only_once()
         Dim strFile As String = Path.GetTempFileName()
+        Dim programConnection As SQLiteConnection = conn
         conn = New SQLiteConnection("Data Source=" & strFile)
         conn.Open()
         Try
@@ -20,6 +21,7 @@ Public Class DatabaseTests
             Assert.Equal(0, DBEntryCount("tblJobsItems", "tblJobsItems", ""))
         Finally
             conn.Close()
+            conn = programConnection
             File.Delete(strFile)
         End Try
     End Sub

@@ -117,6 +117,7 @@ Partial Class frmActivateLicense
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(457, 229)
         Me.ControlBox = false
+        Me.KeyPreview = true
         Me.Controls.Add(Me.btnPaste)
         Me.Controls.Add(Me.lblLostKey)
         Me.Controls.Add(Me.Label2)
