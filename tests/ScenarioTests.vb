@@ -9,7 +9,7 @@ Public Class ScenarioTests
             Scenario.Run(server, "exit", "typed before exit")
         End Using
         Dim folder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "AppTests")
-        Dim settings As String = File.ReadAllText(Directory.GetFiles(folder, "user.config", SearchOption.AllDirectories).Single())
+        Dim settings As String = File.ReadAllText(New DirectoryInfo(folder).GetFiles("user.config", SearchOption.AllDirectories).OrderBy(Function(f) f.LastWriteTime).Last().FullName)
         Assert.Contains("<value>typed before exit</value>", settings)
     End Sub
 
