@@ -37,15 +37,10 @@ Namespace EO.WebEngine
     End Class
 
     Public Class Engine
-        Public ReadOnly Property Name As String
         Public ReadOnly Property Options As New EngineOptions
 
-        Private Sub New(ByVal name As String)
-            Me.Name = name
-        End Sub
-
         Public Shared Function Create(ByVal name As String) As Engine
-            Return New Engine(name)
+            Return New Engine
         End Function
     End Class
 End Namespace

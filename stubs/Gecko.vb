@@ -29,11 +29,6 @@ Namespace Gecko
 
     Public Class GeckoNavigatedEventArgs
         Inherits EventArgs
-        Public ReadOnly Property Uri As Uri
-
-        Friend Sub New(ByVal uri As Uri)
-            Me.Uri = uri
-        End Sub
     End Class
 
     Public Class GeckoProgressEventArgs
@@ -134,7 +129,7 @@ Namespace Gecko
         Private Sub Load(ByVal url As String)
             If url Is Nothing Then Return
             Dim uri As New Uri(url)
-            RaiseEvent Navigating(Me, New Events.GeckoNavigatingEventArgs(uri))
+            RaiseEvent Navigating(Me, New Events.GeckoNavigatingEventArgs)
             _IsBusy = True
             RaiseEvent ProgressChanged(Me, New GeckoProgressEventArgs(0, 1))
             Dim html As String
@@ -147,7 +142,7 @@ Namespace Gecko
             End Try
             _Url = uri
             _Document = New GeckoDocument(html)
-            RaiseEvent Navigated(Me, New GeckoNavigatedEventArgs(uri))
+            RaiseEvent Navigated(Me, New GeckoNavigatedEventArgs)
             RaiseEvent ProgressChanged(Me, New GeckoProgressEventArgs(1, 1))
             _IsBusy = False
             RaiseEvent StatusTextChanged(Me, EventArgs.Empty)
@@ -159,10 +154,5 @@ End Namespace
 Namespace Gecko.Events
     Public Class GeckoNavigatingEventArgs
         Inherits EventArgs
-        Public ReadOnly Property Uri As Uri
-
-        Friend Sub New(ByVal uri As Uri)
-            Me.Uri = uri
-        End Sub
     End Class
 End Namespace
