@@ -19,6 +19,13 @@ Public Class DatabaseTests
             Assert.Equal(2, DBGetVersion())
             Assert.Equal(1, DBEntryCount("Pins", "ID", ""))
             Assert.Equal(0, DBEntryCount("tblJobsItems", "tblJobsItems", ""))
+
+            ' A byte-array value goes in through its parameter.
+            DBUpdate("Pins", "ID", "@1", "", New Byte() {7, 8})
+            Using cmd As SQLiteCommand = conn.CreateCommand()
+                cmd.CommandText = "SELECT hex(ID) FROM Pins"
+                Assert.Equal("0708", cmd.ExecuteScalar())
+            End Using
         Finally
             conn.Close()
             conn = programConnection

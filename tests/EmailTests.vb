@@ -13,22 +13,26 @@ Public Class EmailTests
         Dim received As Task(Of String) = Task.Run(Function() Receive(listener))
 
         Dim result As String = clsEmailer.SendEmailMessage("127.0.0.1", False, "user", "secret", "support@vendor.example", "user@mail.example", "Debug files", "See attached.",
-                                                           New ArrayList From {"copy@mail.example", ""}, New ArrayList From {attachment},
+                                                           New ArrayList From {"copy@mail.example", "", "copy@my-mail1.example"}, New ArrayList From {attachment},
                                                            CStr(CType(listener.LocalEndpoint, IPEndPoint).Port))
 
         Assert.Equal("SUCCESS", result)
         Dim session As String = received.Result
         Assert.Contains("RCPT TO:<support@vendor.example>", session)
         Assert.Contains("RCPT TO:<copy@mail.example>", session)
+        Assert.Contains("RCPT TO:<copy@my-mail1.example>", session)
         Assert.DoesNotContain("Bcc:", session)
         Assert.Contains("Subject: Debug files", session)
         Assert.Contains(Path.GetFileName(attachment), session)
         listener.Stop()
+        ' The attached file is closed once the message is sent.
+        File.Open(attachment, FileMode.Open, FileAccess.ReadWrite, FileShare.None).Dispose()
     End Sub
 
     <Fact>
     Public Sub An_invalid_blind_copy_address_is_refused_before_sending()
         Assert.True(clsEmailer.ValidateEmailAddress("copy@mail.example"))
+        Assert.True(clsEmailer.ValidateEmailAddress("copy@1mail.example"))
         Assert.Equal("Invalid Blind Copy email address: not-an-address",
                      clsEmailer.SendEmailMessage("127.0.0.1", False, "user", "secret", "support@vendor.example", "user@mail.example", "Debug files", "See attached.",
                                                  New ArrayList From {"not-an-address"}, Nothing, "1"))

@@ -203,6 +203,18 @@ Public Class MainWindowTests
         Ui.Run(Sub() _form.CheckForUpdatesToolStripMenuItem.PerformClick())
         Assert.Equal("You are already running the latest version.", Ui.Messages.Last())
         Assert.True(_window.Server.Asked("http://www.update-server.example:"))
+
+        ' Versions compare part by part: 3.0.10 is older than this 3.1.0.
+        Using older As New VendorServer("LatestVersion=3.0.10")
+            older.Use()
+            Try
+                Ui.AnswerMessage(DialogResult.No)
+                Ui.Run(Sub() _form.CheckForUpdatesToolStripMenuItem.PerformClick())
+                Assert.Equal("You are already running the latest version.", Ui.Messages.Last())
+            Finally
+                _window.Server.Use()
+            End Try
+        End Using
     End Sub
 
     Private Shared Sub CallOnClick(ByVal control As Control)

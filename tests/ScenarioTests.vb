@@ -32,6 +32,15 @@ Public Class ScenarioTests
     End Sub
 
     <Fact>
+    Public Sub An_older_release_is_not_offered_at_start()
+        Using server As New VendorServer("LatestVersion=3.0.10")
+            Scenario.Run(server, "start", "No")
+            Assert.True(server.Asked("/updates.php"))
+            Assert.False(server.Asked("/blocked.php"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub A_blocked_version_ends_the_program_at_start_when_the_update_is_refused()
         Using server As New VendorServer("LatestVersion=3.2.0", "BlockedVersions=3.0.0,3.1.0")
             Dim child As Process = Scenario.Run(server, "start", "Cancel")

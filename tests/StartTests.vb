@@ -40,7 +40,7 @@ Public Class StartTests
         Dim form As App.Licensing.MainForm = _window.Form
         Dim page As String = Path.GetTempFileName()
         File.WriteAllText(page, "<html><body>" &
-            Pin("/pin/111/", 10, 3) & Pin("/pin/222/", 5, 7) & Pin("https://www.pinterest.com/pin/333/", 20, 1) & Pin("/board/444/", 9, 9) &
+            Pin("/pin/111/", 10, 3) & Pin("/pin/222/", 5, 7) & Pin("https://www.pinterest.com/pin/333/", 20, 1) & Pin("/board/444/", 9, 9) & Pin("/pin/555/", "1,234", 2) &
             "</body></html>")
         Dim arrIDs As Func(Of ArrayList) = Function() CType(Ui.GetPrivate(form, "arrIDs"), ArrayList)
         Dim ids As Func(Of String) = Function() String.Join(" ", arrIDs().ToArray())
@@ -51,7 +51,7 @@ Public Class StartTests
                    Ui.CallPrivate(form, "GetLinks", 0)
                    Ui.CallPrivate(form, "GetLinks", 0)
                End Sub)
-        Assert.Equal("111,3,10,x 222,7,5,x 333,1,20,x", Ui.Run(ids))
+        Assert.Equal("111,3,10,x 222,7,5,x 333,1,20,x 555,2,1234,x", Ui.Run(ids))
 
         ' SortPins stores the entries, a blank one being a pin to skip; reading them back in order goes
         ' through DBFillArrayList, whose SQL needs the hidden text CachedText58 between its parts.
@@ -80,7 +80,7 @@ Public Class StartTests
         Next
     End Sub
 
-    Private Shared Function Pin(ByVal href As String, ByVal likes As Integer, ByVal repins As Integer) As String
+    Private Shared Function Pin(ByVal href As String, ByVal likes As String, ByVal repins As Integer) As String
         Return "<div><div><div><a class=""pinImageWrapper"" href=""" & href & """></a></div></div>" &
                "<em class=""likeCountSmall"">" & likes & "</em><em class=""repinCountSmall"">" & repins & "</em></div>"
     End Function

@@ -39,9 +39,9 @@ Public Class clsEmailer
         ' is caught and returned as its message text instead of being thrown, so callers must
         ' compare the result with "SUCCESS".
         Try
-            'Variable decs.
-            Dim message As New MailMessage(sendFrom, sendTo, sendSubject, sendMessage)
-            Dim client As SmtpClient
+            'Variable decs. All are disposed at End Using, which closes the attached files (the
+            'attachments on their own too, as Mono's MailMessage.Dispose leaves them open).
+            Using message As New MailMessage(sendFrom, sendTo, sendSubject, sendMessage), attachedFiles As AttachmentCollection = message.Attachments, client As New SmtpClient
 
             'Add the blind copy addresses if there are any
             If Not toBcc Is Nothing Then
@@ -73,7 +73,6 @@ Public Class clsEmailer
             End If
 
             'Specify the SMTP specifications
-            client = New SmtpClient
             ' This must come before Credentials is assigned, because assigning
             ' UseDefaultCredentials replaces Credentials and would drop the login if the order
             ' were reversed.
@@ -97,6 +96,7 @@ Public Class clsEmailer
 
             'Return the success result.
             Return "SUCCESS"
+            End Using
         Catch ex As Exception
             'Returna n error message if there was a problem.
             Return ex.Message.ToString
@@ -117,7 +117,7 @@ Public Class clsEmailer
             'Email Address Check
             ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
 
-            Dim EmailAddressPattern As New System.Text.RegularExpressions.Regex("\w+@[a-zA-Z_]+?\.[a-zA-Z]{2,3}")
+            Dim EmailAddressPattern As New System.Text.RegularExpressions.Regex("\w+@[a-zA-Z0-9_-]+?\.[a-zA-Z]{2,3}")
 
             If EmailAddressPattern.IsMatch(EmailAddressString) Then
                 Return True

@@ -25,6 +25,12 @@ Public Class frmActivateLicense
             Dim strArguments(0) As String
 
             strArguments(0) = "CreateLog"
+            ' A report asked for while the previous one is still being made waits for it, as
+            ' RunWorkerAsync throws while the worker is busy.
+            While bwGeneral.IsBusy
+                Application.DoEvents()
+                Threading.Thread.Sleep(10)
+            End While
             bwGeneral.RunWorkerAsync(strArguments)
 
             While bwGeneral.IsBusy
@@ -35,6 +41,7 @@ Public Class frmActivateLicense
             Dim frmError As New frmError
             frmError.blnManualReport = True
             frmError.ShowDialog()
+            frmError.Dispose()
 
         End If
 

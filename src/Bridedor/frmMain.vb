@@ -145,13 +145,10 @@ Public Class frmMain
 
             strLatestVersion = GetStringPart(strLatestVersion, " ", "URL", False)
 
-            ' Versions are compared as digit strings with the dots removed. For example, 1.2.3
-            ' becomes 123. If either value is not numeric, no update is assumed.
-            strThisVersion = Replace(strThisVersion, ".", "")
-            strLatestVersion = Replace(strLatestVersion, ".", "")
-
+            ' Versions are compared part by part, so 3.0.10 is older than 3.1.0. If either value is
+            ' not a version, no update is assumed.
             Try
-                If CInt(strThisVersion) < CInt(strLatestVersion) Then
+                If New System.Version(strThisVersion) < New System.Version(strLatestVersion) Then
                     blnUpdateAvailable = True
                 Else
                     blnUpdateAvailable = False
@@ -339,7 +336,7 @@ Public Class frmMain
         ToolStripProgressBar1.Visible = True
         Dim curProgress = CInt(e.CurrentProgress)
         Dim maxProgress = CInt(e.MaximumProgress)
-        If curProgress <= 0 Then
+        If curProgress <= 0 Or maxProgress <= 0 Then
             ToolStripProgressBar1.Value = 0
             ToolStripProgressBar1.Visible = False
         Else
@@ -842,6 +839,7 @@ Public Class frmMain
             SaveSettings()
 
             DBDelete("Pins", "")
+            arrIDs.Clear()
 
             DoMain()
             My.Settings.Save()
@@ -916,7 +914,7 @@ Public Class frmMain
             System.Threading.Thread.Sleep(10)
         End While
 
-        webBrowser1.Navigate("https://www.pinterest.com/search/pins/?q=" & Replace(txtSearch.Text, " ", "+"))
+        webBrowser1.Navigate("https://www.pinterest.com/search/pins/?q=" & WebUtility.UrlEncode(txtSearch.Text))
 
         BrowserWaitTextLoad("pinDescription", True)
         BrowserWaitLoadCompletely()
@@ -1114,8 +1112,9 @@ Public Class frmMain
                 End Try
 
                 ' Each entry is built as "href,likes,repins". AddIDToList turns "/pin/12345/,10,3"
-                ' into "12345,10,3", and SortPins later splits it on commas.
-                AddIDToList(strDesired & "," & strLikes & "," & strRepins)
+                ' into "12345,10,3", and SortPins later splits it on commas, so the counts' thousands
+                ' separators are dropped.
+                AddIDToList(strDesired & "," & Replace(strLikes, ",", "") & "," & Replace(strRepins, ",", ""))
 
                 Application.DoEvents()
                 System.Threading.Thread.Sleep(5)
@@ -1205,7 +1204,7 @@ Public Class frmMain
 
             If blnStopped = True Then Exit For
 
-            NProgressBar1.Properties.Text = "Downloading pin " & i + 1 & "/" & arrIDs.Count
+            NProgressBar1.Properties.Text = "Downloading pin " & i + 1 & "/" & x
             NProgressBar1.Properties.Value = i + 1
 
             System.Diagnostics.Trace.TraceInformation(arrIDs(i).ToString)
@@ -1266,6 +1265,7 @@ Public Class frmMain
                 strExactURL = hdoc.DocumentNode.SelectSingleNode("//img[contains(@class,'pinImage')]").GetAttributeValue("src", "")
             Catch
                 Trace.TraceInformation("")
+                strExactURL = ""
             End Try
 
 

@@ -91,7 +91,12 @@ Public Class frmUpdate
         Catch ex As Exception
             Trace.TraceInformation("ERROR: " & ex.Message)
             strSavePath = Replace(strSavePath, "SetupBridedor.exe", "setup2.exe", , , vbTextCompare)
-            Download(strUpdateURL, strSavePath)
+            Try
+                Download(strUpdateURL, strSavePath)
+            Catch ex2 As Exception
+                MsgBox(ex2.Message)
+                Exit Sub
+            End Try
         End Try
         Me.Label1.Text = "Downloading..."
     End Sub
@@ -191,7 +196,14 @@ Again:
             Me.Invoke(New BarInvoker(AddressOf DisplayBar), param)
             _oStream.BeginRead(_DataBuffer, 0, 8192, AddressOf AsynDownload, Nothing)
         Catch ex As Exception
-
+            _oStream.Close()
+            _oFile.Close()
+            _oWebClient.Dispose()
+            Me.Invoke(New MethodInvoker(Sub()
+                                            btnCheckUpdate.Enabled = True
+                                            btnInstall.Enabled = True
+                                        End Sub))
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -261,9 +273,9 @@ Again:
             File.Copy(sFiles(i), sDestinationPath + "\" + Path.GetFileName(sFiles(i)), True)
             If Me.NProgressBar1.InvokeRequired Then
                 Dim d As New ProgressValInvoke(AddressOf ProgressVal)
-                Me.Invoke(d, New Object() {1})
+                Me.Invoke(d, New Object() {i + 1})
             Else
-                Me.NProgressBar1.Properties.Value = 1
+                Me.NProgressBar1.Properties.Value = i + 1
             End If
         Next i
 
@@ -356,15 +368,13 @@ Again:
         Trace.TraceInformation("strThisVersion: " & sVer)
         Trace.TraceInformation("strUpdateString: " & strData)
         sNewVer = GetStringPart(strData, " ", "URL", False)
-
-        sVer = Replace(sVer, ".", "")
-        sNewVer = Replace(sNewVer, ".", "")
+        sNewVersion = sNewVer
 
         sDescription = GetStringPart(strData, "DESCRIPTION: ", "", False)
         sURL = GetStringPart(strData, "URL: ", "DESCRIPTION", False)
 
         Try
-            If CType(sVer, Integer) < CType(sNewVer, Integer) Then
+            If New Version(sVer) < New Version(sNewVer) Then
                 Update_Available = True
             Else
                 Update_Available = False

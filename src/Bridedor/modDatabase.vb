@@ -139,7 +139,6 @@ Module modDatabase
         strQueryString = strQueryString & StringTable.CachedText58() & strWhereClause
 
         Dim strCommand As SQLiteCommand = conn.CreateCommand
-        strCommand.CommandText = strQueryString
 
         If Not strParameter1 Is Nothing Then
             strQueryString = Replace(strQueryString, gC_At1BREAK, gC_At1)
@@ -150,6 +149,7 @@ Module modDatabase
             strQueryString = Replace(strQueryString, gC_At2BREAK, gC_At2)
             strCommand.Parameters.AddWithValue(gC_At2, strParameter2)
         End If
+        strCommand.CommandText = strQueryString
 
         strCommand.ExecuteNonQuery()
         strCommand.Dispose()
@@ -185,7 +185,7 @@ Module modDatabase
     'Get a value form the database
     Public Function DBGetValue(ByVal strTable As String, ByVal strColumn As String, ByVal strWhereClause As String, Optional ByVal strDefaultValue As String = "") As String
         Dim strQueryString As String = "SELECT " & strColumn & " FROM " & strTable & StringTable.CachedText58() & strWhereClause
-        Dim strReturn As String
+        Dim strReturn As String = strDefaultValue
         Dim strCommand As SQLiteCommand = conn.CreateCommand
         strCommand.CommandText = strQueryString
         Dim strReader As SQLiteDataReader = strCommand.ExecuteReader

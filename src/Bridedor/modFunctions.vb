@@ -110,6 +110,7 @@ Module modFunctions
         BitBlt(dc2.ToInt32, 0, 0, gibSo.Right, gibSo.Bottom, sdc, 0, 0,
                &HCC0020) ' SRCCOPY = &HCC0020 - Copies a source rectangle into a destination rectangle
         dg1.ReleaseHdc(dc2)
+        dg1.Dispose()
 
         ReleaseDC(0, sdc)
 
@@ -127,6 +128,7 @@ Module modFunctions
         Else
             objBitmap.Save(strFilename, imgFormat)
         End If
+        objBitmap.Dispose()
 
         ' Set only after the save succeeded. A failed save throws before this line and leaves the
         ' previous path.
@@ -262,11 +264,13 @@ Module modFunctions
 
         Dim strResultString As String = String.Empty
 
-        ' Empty input, a Length of 3 or less, or text no longer than Length all return an empty
-        ' string rather than the text. Example: 10 characters with Length 8 keeps the first 5 and
+        ' Text no longer than Length is returned as it is; empty input, or a Length of 3 or less,
+        ' returns an empty string. Example: 10 characters with Length 8 keeps the first 5 and
         ' appends the suffix.
         If Not (String.IsNullOrEmpty(Text)) AndAlso Length > 3 AndAlso Text.Length > Length Then
             strResultString = Text.Substring(0, (Length - 3)) & StringTable.CachedText681()
+        ElseIf Not (String.IsNullOrEmpty(Text)) AndAlso Text.Length <= Length Then
+            strResultString = Text
         End If
 
         StringCut = strResultString
@@ -292,7 +296,7 @@ Module modFunctions
                 ' marker is ignored.
                 intEnd = InStr(intStart, strString, strEndPosString, CompareMethod.Text) +
                          IIf(blnInclude, Len(strEndPosString), 0)
-                If Not (intEnd > 0) Then
+                If Not (intEnd > IIf(blnInclude, Len(strEndPosString), 0)) Then
                     intEnd = Len(strString)
                 End If
             Else
@@ -309,11 +313,14 @@ Module modFunctions
     Public Function GetArrayOccurrences(ByVal arr() As String, ByVal search As String, ByVal startIndex As Integer,
                                         ByVal caseSensitive As Boolean, ByVal exactMatch As Boolean) As Integer
         Dim occurrences As Integer = 0
-        ' Starting one below startIndex lets the first IndexOf search begin at startIndex itself.
-        ' Matches use Equals, so {"a","b","a"} searched for "a" from 0 counts 2.
+        ' Starting one below startIndex lets the first search begin at startIndex itself. An exact
+        ' match is the whole item, otherwise the item contains the search; caseSensitive False
+        ' ignores case. {"a","b","A"} searched for "a" from 0 counts 1, or 2 ignoring case.
+        Dim comparison As StringComparison = If(caseSensitive, StringComparison.Ordinal, StringComparison.OrdinalIgnoreCase)
         Dim currentIndex As Integer = startIndex - 1
         Do
-            currentIndex = Array.IndexOf(arr, search, currentIndex + 1)
+            currentIndex = Array.FindIndex(arr, currentIndex + 1, Function(item) item IsNot Nothing AndAlso
+                If(exactMatch, String.Equals(item, search, comparison), item.IndexOf(search, comparison) > -1))
             If currentIndex > -1 Then
                 occurrences += 1
             End If
@@ -386,6 +393,8 @@ Module modFunctions
         ' Points at the last character of the variable name. Each pass reads the next character
         ' and appends it, until the GetString802 terminator or the end of the string is reached.
         lngPosition = InStr(1, strQueryString, strVariable, CompareMethod.Text) + Len(strVariable) - 1
+        ' A variable that is not in the string has no value.
+        If InStr(1, strQueryString, strVariable, CompareMethod.Text) = 0 Then Return strResult
 
         Do Until strChar = StringTable.GetString802()
             strResult = strResult & strChar

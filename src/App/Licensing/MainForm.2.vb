@@ -66,6 +66,7 @@ Partial Public Class MainForm
         Dim SendError As New ErrorForm
         SendError.UseCompactLayout = blnManual
         SendError.ShowDialog()
+        SendError.Dispose()
 
         Me.Cursor = Cursors.Default
     End Sub
@@ -640,7 +641,8 @@ GETLASTID:
                     strRepins = 0
                 End Try
 
-                AddIDToList(strDesired & "," & strRepins & "," & strLikes & ",x")
+                ' The counts' thousands separators are dropped, as the entry is split on commas.
+                AddIDToList(strDesired & "," & Replace(strRepins, ",", "") & "," & Replace(strLikes, ",", "") & ",x")
 
                 Application.DoEvents()
                 Threading.Thread.Sleep(5)

@@ -115,7 +115,7 @@ Reload:
                         Application.DoEvents()
                         System.Threading.Thread.Sleep(10)
 
-                        If TextExists("SnackBrand.item", True, System.String.Empty, Nothing) OrElse TextExists("v5.Board", True, System.String.Empty, Nothing) OrElse webView1.EvalScript("document.getElementsByClassName('KeywordRelatedSearches').length", False) <> System.String.Empty Then
+                        If TextExists("SnackBrand.item", True, System.String.Empty, Nothing) OrElse TextExists("v5.Board", True, System.String.Empty, Nothing) OrElse webView1.EvalScript("document.getElementsByClassName('KeywordRelatedSearches').length", False) > 0 Then
                             Exit Do
                         End If
 
@@ -204,11 +204,11 @@ Reload:
 
                     Trace.TraceInformation("Trimmed title: " & strTitle)
 
-                    ' When an og:title meta tag exists, its content becomes strImageURL and none
-                    ' of the fallbacks below run.
+                    ' When an og:title meta tag exists, the og:image content becomes strImageURL
+                    ' and none of the fallbacks below run.
                     If webView1.EvalScript("document.querySelectorAll(""meta[property='og:title']"").length") > 0 Then
                         Trace.TraceInformation("Location of meta tag 1 found; property=og:title")
-                        strImageURL = CStr(webView1.EvalScript("document.querySelector(""meta[property='og:title']"").content", False))
+                        strImageURL = CStr(webView1.EvalScript("document.querySelector(""meta[property='og:image']"").content", False))
                         Trace.TraceInformation("Image URL: " & strImageURL)
                     Else
                         ' Pins with a pinterestapp:source meta tag are skipped.
@@ -257,7 +257,7 @@ Reload:
 
                             ' A page without a closeup element is treated as a missing pin and
                             ' skipped.
-                            If Not webView1.EvalScript("document.getElementById(""closeup"")", False) Then
+                            If webView1.EvalScript("document.getElementById(""closeup"")", False) Is Nothing Then
                                 Trace.TraceInformation("Meta tags not found, item must not exist")
                                 blnSkip = True
 
@@ -271,7 +271,7 @@ Reload:
                                 If webView1.EvalScript("document.querySelector(""meta[property='og:image']"").content", False).Contains(".gif") Or webView1.EvalScript("document.querySelector(""meta[property='og:image']"").content", False).Contains(".mp4") Then
                                     strImageURL = CStr(webView1.EvalScript("document.querySelector(""meta[property='og:image']"").content", False))
                                 Else
-                                    strImageURL = CStr(webView1.EvalScript("document.querySelector(""meta[property='og:image']"")", False))
+                                    strImageURL = CStr(webView1.EvalScript("document.querySelector(""meta[property='og:image']"").content", False))
                                 End If
                             ElseIf webView1.EvalScript("document.getElementsByClassName('subjectPin pinJustified centeredWithMeta centered').length") > 0 Then
                                 strImageURL = CStr(webView1.EvalScript("document.getElementsByClassName('subjectPin pinJustified centeredWithMeta centered').item(0)", False))
@@ -379,19 +379,20 @@ Reload:
                     ' The page script is started first, and after a 300 ms pause its result
                     ' variable is read back into strResult.
                     If My.Settings.radUsePrimaryDownloadMethod Then
-                        strResult = CStr(webView1.EvalScript("bridedorDownload()", False))
-                        WaitMilliseconds(300)
                         strGlobal_DownloadPath = strSavedFilename
-                        ' This is reset before the wait loop below, so a completion flag left from
-                        ' the previous pin cannot end that wait early.
+                        ' This is reset before the download starts, so a completion flag left from
+                        ' the previous pin cannot end the wait below early, and one that arrives
+                        ' within the pause is kept.
                         blnGlobal_DownloadCompleted = False
                         strGlobal_BlobPath = System.String.Empty
+                        strResult = CStr(webView1.EvalScript("bridedorDownload()", False))
+                        WaitMilliseconds(300)
                         strResult = CStr(webView1.EvalScript("return bridedorDownloadPath;", False))
                     End If
 
 
                     ' The wait ends on the completion flag or on Stop. After 10 seconds without
-                    ' completion, the whole pin restarts from the blank page.
+                    ' completion, the pin is left and the next one starts.
                     If strResult = "selenium" Then
                         currentTime = Now()
                         Do Until blnGlobal_DownloadCompleted = True Or blnStopped
@@ -400,7 +401,7 @@ Reload:
                             If SecondsSince(currentTime) >= 10 Then
                                 Trace.TraceInformation("TIMEOUT: Reached 10 seconds and did not recieve a response for the image in the page, moving onto next image.")
 
-                                GoTo Reload
+                                GoTo NextPin
                             End If
                         Loop
 
@@ -420,7 +421,7 @@ Reload:
 
                             webView1.Download(strGlobal_BlobPath, strSavedFilename)
                         End If
-                    ElseIf Not strImageURL.ToString.StartsWith("data") Then
+                    ElseIf strImageURL.ToString.StartsWith("data") Then
                         Trace.TraceInformation("Image is still in data format and xhr pull hasn't worked, skipping (data format not yet supported)")
 
                         blnSkip = True

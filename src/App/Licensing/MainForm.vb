@@ -236,7 +236,7 @@ Partial Public Class MainForm
             ' VB's Or does not short-circuit, so every one of these page checks runs on each pass.
             blnLoadingPopup = TextExists("js signupPage notification", True, StringTable.CachedText86(), Nothing) Or
                               TextExists("Join everyone who’s pinning for ideas.", False, StringTable.CachedText86(), Nothing) Or
-                              Not webView1.EvalScript("document.body.innerHTML") Or
+                              CStr(webView1.EvalScript("document.body.innerHTML")) = System.String.Empty Or
                               TextExists("relationship compField", False, StringTable.CachedText86(), Nothing) Or
                               TextExists("_asc search base", False, StringTable.CachedText86(), Nothing) Or
                               (TextExists("id main desktop foundContent Default ui_nerd", False, StringTable.CachedText86(), Nothing) And TextExists("search", False, StringTable.CachedText86(), Nothing)) Or
@@ -307,13 +307,13 @@ Partial Public Class MainForm
                 End If
             End If
 
-            If webView1.EvalScript("document.getElementsByClassName(""u-full-width search-component-container search") > 0 Then
+            If webView1.EvalScript("document.getElementsByClassName(""u-full-width search-component-container search"").length") > 0 Then
                 Trace.TraceInformation("Shows search box.")
                 Exit While
-            ElseIf webView1.EvalScript("document.getElementsByClassName(""u-full-width search-component-container base RoundedCorners"")") > 0 Then
+            ElseIf webView1.EvalScript("document.getElementsByClassName(""u-full-width search-component-container base RoundedCorners"").length") > 0 Then
                 Trace.TraceInformation("Shows search box.")
                 Exit While
-            ElseIf webView1.EvalScript("document.getElementsByClassName(""u-full-width search-component-container error RoundedCorners"")") > 0 Then
+            ElseIf webView1.EvalScript("document.getElementsByClassName(""u-full-width search-component-container error RoundedCorners"").length") > 0 Then
                 Trace.TraceInformation("Shows search box.")
                 Exit While
             ElseIf TextExists("searchForm Form search-form", False, StringTable.CachedText86(), Nothing) Then
@@ -362,13 +362,10 @@ Partial Public Class MainForm
 
             strLatestVersion = GetStringPart(strLatestVersion, " ", "URL", False)
 
-            ' Versions are compared as digit strings with the dots removed, so 1.2.3 becomes 123. If
-            ' either value is not numeric, no update is assumed.
-            strThisVersion = Replace(strThisVersion, ".", "")
-            strLatestVersion = Replace(strLatestVersion, ".", "")
-
+            ' Versions are compared part by part, so 3.0.10 is older than 3.1.0. If either value is
+            ' not a version, no update is assumed.
             Try
-                blnUpdateAvailable = CInt(strThisVersion) < CInt(strLatestVersion)
+                blnUpdateAvailable = New System.Version(strThisVersion) < New System.Version(strLatestVersion)
             Catch ex As Exception
                 blnUpdateAvailable = False
             End Try
