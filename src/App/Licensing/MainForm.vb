@@ -116,7 +116,7 @@ Partial Public Class MainForm
         txtDownloadAmount.Text = My.Settings.txtDownloadAmount
         txtDestinationFolder.Text = My.Settings.txtDestinationFolder
         ' A stored index that points at the "Predefined names" item works only if that item was
-        ' added first, which is why RestoreSettings runs after the check at 182.
+        ' added first, which is why RestoreSettings runs after that check in frmMain_Load.
         cboSavedFilename.SelectedIndex = My.Settings.cboSavedFilename
         chkSortResultsByRepins.Checked = My.Settings.chkSortResultsByRepins
         chkSortByRepins.Checked = My.Settings.chkSortByRepins
@@ -254,7 +254,6 @@ Partial Public Class MainForm
             ' Polls every 500 ms for as long as the signup button is in the page, with no limit.
             While TextExists("js SignupButton Button primary rounded", True, StringTable.CachedText86(), Nothing)
                 WaitMilliseconds(500)
-                Dim now1 As Date = Now
             End While
 
             Trace.TraceInformation("Finished waiting.")
@@ -522,7 +521,7 @@ Partial Public Class MainForm
         bo.AllowJavaScript = True
         bo.LoadImages = True
 
-        ' The engine and view settings are all assigned before Create binds the view at 345.
+        ' The engine and view settings are all assigned before Create binds the view below.
         browserEngine.Options.SetDefaultBrowserOptions(bo)
 
         webView1 = New EO.WebBrowser.WebView()
