@@ -70,7 +70,7 @@ Public Class frmUpdate
             Dim d As New ProgressMaxInvoke(AddressOf ProgressMax)
             Me.Invoke(d, New Object() {_iContentLength \ 1024})
         Else
-            Me.NProgressBar1.Properties.Maximum = CInt((_iContentLength \ 1024))
+            Me.NProgressBar1.Properties.Maximum = CInt(_iContentLength \ 1024)
         End If
 
         strCurrentProcess = "Downloading"
@@ -165,14 +165,13 @@ Again:
         _oFile = New IO.FileStream(sFilePath, IO.FileMode.Create)
 
         Me.Label1.Text = "Downloading..."
-        _oStream.BeginRead(_DataBuffer, 0, 8192, AddressOf AsynDownload, Nothing)
+        _oStream.BeginRead(_DataBuffer, 0, _DataBuffer.Length, AddressOf AsynDownload, Nothing)
         Me.Label1.Text = "Downloading..."
     End Sub
 
     Private Sub AsynDownload(ByVal ar As IAsyncResult)
         Try
-            Dim iReadSize As Integer = 0
-            iReadSize = _oStream.EndRead(ar)
+            Dim iReadSize As Integer = _oStream.EndRead(ar)
             If iReadSize < 1 Then
                 _oStream.Close()
                 _oFile.Close()
@@ -194,7 +193,7 @@ Again:
             _oFile.Write(_DataBuffer, 0, iReadSize)
             Dim param() As Object = New Object() {_iTotalBytes}
             Me.Invoke(New BarInvoker(AddressOf DisplayBar), param)
-            _oStream.BeginRead(_DataBuffer, 0, 8192, AddressOf AsynDownload, Nothing)
+            _oStream.BeginRead(_DataBuffer, 0, _DataBuffer.Length, AddressOf AsynDownload, Nothing)
         Catch ex As Exception
             _oStream.Close()
             _oFile.Close()

@@ -255,7 +255,7 @@ Module modFunctions
             ' Every write failure is swallowed. The log records how many processes share this
             ' program's name.
             Trace.TraceInformation(StringTable.GetString795())
-            Trace.TraceInformation(StringTable.GetString796() & CStr(Process.GetProcessesByName(Process.GetCurrentProcess.ProcessName).Length))
+            Trace.TraceInformation(StringTable.GetString796() & Process.GetProcessesByName(Process.GetCurrentProcess.ProcessName).Length)
         End Try
 
     End Sub
@@ -457,8 +457,8 @@ Module modFunctions
 
         Try
 
-            Trace.TraceInformation(StringTable.CachedText259() & CStr(intTimeDelayFrom) &
-                                   StringTable.CachedText260() & CStr(intTimeDelayTo))
+            Trace.TraceInformation(StringTable.CachedText259() & intTimeDelayFrom &
+                                   StringTable.CachedText260() & intTimeDelayTo)
             blnOverrule = False
             ' And binds tighter than Or, so this reads (To - From > 0) Or (To <> 0 And From <> 0).
             ' A 0–0 range skips the wait, 5–5 waits exactly 5 seconds, and 0–10 waits anywhere
@@ -506,7 +506,7 @@ Module modFunctions
                             strHoursText = StringTable.CachedText244() & strHoursText
                         End If
                         ' Display the text.
-                        lblProgress.Text = CStr(strBaseInfoText & StringTable.CachedText86()) & IIf(intHours = 0, StringTable.CachedText86(), CStr(intHours) & StringTable.CachedText25()) & CStr(strMinutesText) & StringTable.CachedText25() & CStr(strHoursText) & CStr(StringTable.CachedText86())
+                        lblProgress.Text = strBaseInfoText & StringTable.CachedText86() & IIf(intHours = 0, StringTable.CachedText86(), intHours & StringTable.CachedText25()) & strMinutesText & StringTable.CachedText25() & strHoursText & StringTable.CachedText86()
                         Application.DoEvents()
 
                         ' Store this value.

@@ -23,11 +23,11 @@ Partial Public Class MainForm
 
         Trace.TraceInformation("DownloadPins()")
 
-        strID = System.String.Empty
-        strImageURL = System.String.Empty
-        strTitle = System.String.Empty
+        strID = String.Empty
+        strImageURL = String.Empty
+        strTitle = String.Empty
 
-        strSavedFilename = System.String.Empty
+        strSavedFilename = String.Empty
 
         strDestinationFolder = Me.txtDestinationFolder.Text
         If Not Directory.Exists(strDestinationFolder) Then
@@ -44,7 +44,7 @@ Partial Public Class MainForm
             intDownloadAmount = arrIDs.Count
         End If
 
-        Trace.TraceInformation("Download amount changed to " & CStr(intDownloadAmount))
+        Trace.TraceInformation("Download amount changed to " & intDownloadAmount)
 
         Me.NProgressBar1.Properties.Value = 0
         Me.NProgressBar1.Properties.Maximum = intDownloadAmount
@@ -58,12 +58,12 @@ Partial Public Class MainForm
                 End If
 
                 ' Blank entries are pins that were marked to be skipped
-                If arrIDs(intLoops) = System.String.Empty Then
+                If arrIDs(intLoops) = String.Empty Then
                     Trace.TraceInformation("Blank line found (pin has been a skip), skipping")
                     Continue For
                 End If
 
-                Me.NProgressBar1.Properties.Text = "Downloading pin " & CStr(intLoops + 1) & " of " & CStr(intDownloadAmount)
+                Me.NProgressBar1.Properties.Text = "Downloading pin " & intLoops + 1 & " of " & intDownloadAmount
                 Trace.TraceInformation(Me.NProgressBar1.Properties.Text)
                 Me.NProgressBar1.Properties.Value = intLoops + 1
 
@@ -72,7 +72,7 @@ Partial Public Class MainForm
                     ' Replace strips every "/" in the ID, not only the trailing one: "123/"
                     ' becomes "123". The cleaned value is written back into arrIDs, so the URL,
                     ' filename and database row all use it.
-                    arrIDs(intLoops) = Replace(CStr(arrIDs(intLoops)), "/", System.String.Empty)
+                    arrIDs(intLoops) = Replace(CStr(arrIDs(intLoops)), "/", String.Empty)
                 End If
 
                 Me.txtLog.AppendText(vbCrLf & Me.NProgressBar1.Properties.Text & " -> " & arrIDs(intLoops).ToString)
@@ -89,7 +89,7 @@ Reload:
                     currentTime = Now()
                     ' This waits until the view reports an empty Url for the blank page. If that
                     ' takes 5 seconds, the pin starts over.
-                    Do Until webView1.Url = System.String.Empty
+                    Do Until webView1.Url = String.Empty
                         Application.DoEvents()
                         If SecondsSince(currentTime) >= 5 Then
                             Trace.TraceInformation("Page failed to blank, redoing.")
@@ -111,11 +111,11 @@ Reload:
                     ' Polling stops on an og:video meta tag, on one of the page markers, on the
                     ' not-found text, or on Stop. Sleep(10) keeps the loop from spinning at full
                     ' speed while DoEvents keeps the form responsive.
-                    Do Until blnStopped Or TextExists("property=""og:video", True, System.String.Empty, Nothing) = True
+                    Do Until blnStopped Or TextExists("property=""og:video", True, String.Empty, Nothing) = True
                         Application.DoEvents()
                         System.Threading.Thread.Sleep(10)
 
-                        If TextExists("SnackBrand.item", True, System.String.Empty, Nothing) OrElse TextExists("v5.Board", True, System.String.Empty, Nothing) OrElse webView1.EvalScript("document.getElementsByClassName('KeywordRelatedSearches').length", False) > 0 Then
+                        If TextExists("SnackBrand.item", True, String.Empty, Nothing) OrElse TextExists("v5.Board", True, String.Empty, Nothing) OrElse webView1.EvalScript("document.getElementsByClassName('KeywordRelatedSearches').length", False) > 0 Then
                             Exit Do
                         End If
 
@@ -142,7 +142,7 @@ Reload:
                     Trace.TraceInformation("Fully loaded")
 
                     ' Get Item HTML
-                    If TextExists("property=""og:video", False, System.String.Empty, Nothing) = True And chkSkipVideos.Checked = True Then
+                    If TextExists("property=""og:video", False, String.Empty, Nothing) = True And chkSkipVideos.Checked = True Then
                         Trace.TraceInformation("Video item found and skipping is enabled - skipping")
 
                         GoTo NextPin
@@ -173,13 +173,13 @@ Reload:
 
                     ' Fallback order for the title used in filename mode 2: document title, then
                     ' the count of KeywordRelatedSearches elements, then the pin ID.
-                    If strLocation = System.String.Empty Then
+                    If strLocation = String.Empty Then
                         strLocation = CStr(webView1.EvalScript("document.getElementsByClassName('KeywordRelatedSearches').length", False))
                     End If
 
                     Trace.TraceInformation("Title: " & strLocation)
 
-                    If strLocation = System.String.Empty Then
+                    If strLocation = String.Empty Then
                         strLocation = arrIDs(intLoops).ToString
                     Else
                         strLocation = strLocation.Trim
@@ -188,7 +188,7 @@ Reload:
                     strBoardName = webView1.EvalScript("document.getElementsByClassName('boardName').item(0).text", False)
                     Trace.TraceInformation("Board name: " & strBoardName)
                     ' With no board name on the page, the pin ID is used instead.
-                    If strBoardName = System.String.Empty Then
+                    If strBoardName = String.Empty Then
                         strBoardName = arrIDs(intLoops).ToString
                     Else
                         strBoardName = Mid(strBoardName, strBoardName.IndexOf(" · ") + 10)
@@ -221,36 +221,36 @@ Reload:
 
                         ' The remaining sources are tried in order, and each one runs only while
                         ' strImageURL is still empty.
-                        If strImageURL = System.String.Empty Then
+                        If strImageURL = String.Empty Then
                             strImageURL = CStr(webView1.EvalScript("document.querySelector(' meta[property=""al:ios:url"" ]').content", False))
                         End If
 
-                        If strImageURL = System.String.Empty Then
+                        If strImageURL = String.Empty Then
                             strImageURL = CStr(webView1.EvalScript("document.querySelector(""meta[property='pinterestapp:pin']"").content", False))
                         End If
 
-                        If strImageURL = System.String.Empty Then
+                        If strImageURL = String.Empty Then
                             Try
                                 strImageURL = CStr(webView1.EvalScript("document.querySelector(""meta[property='og:image:author:url']"").content", False))
                             Catch
-                                Trace.TraceInformation(System.String.Empty)
+                                Trace.TraceInformation(String.Empty)
                             End Try
 
                             Trace.TraceInformation("Location #2: " & strImageURL)
                         End If
 
                         ' #1242 Speed
-                        If strImageURL = System.String.Empty Then
+                        If strImageURL = String.Empty Then
                             Try
                                 strImageURL = CStr(webView1.EvalScript("document.querySelector(""meta[property='al:ios:url']"").content", False))
                             Catch
-                                Trace.TraceInformation(System.String.Empty)
+                                Trace.TraceInformation(String.Empty)
                             End Try
 
                             Trace.TraceInformation("Location #2: " & strImageURL)
                         End If
 
-                        If strImageURL = System.String.Empty Then
+                        If strImageURL = String.Empty Then
                             Trace.TraceInformation(CStr(webView1.EvalScript("document.querySelectorAll(""meta[property='og:title']"").length", False)))
                             Trace.TraceInformation(CStr(webView1.EvalScript("document.querySelectorAll(""div[class='Module Pin centered']"").length", False)))
                             Trace.TraceInformation(CStr(webView1.EvalScript("document.querySelectorAll(""div[class='pinHolder']"").length", False)))
@@ -276,7 +276,7 @@ Reload:
                             ElseIf webView1.EvalScript("document.getElementsByClassName('subjectPin pinJustified centeredWithMeta centered').length") > 0 Then
                                 strImageURL = CStr(webView1.EvalScript("document.getElementsByClassName('subjectPin pinJustified centeredWithMeta centered').item(0)", False))
 
-                                strImageURL = CStr(GetStringPart(strImageURL, "image-thumbnail", "Mask", False))
+                                strImageURL = GetStringPart(strImageURL, "image-thumbnail", "Mask", False)
                             Else
                                 ' This literal has no dot, so Path.GetExtension returns an empty
                                 ' extension for the filename.
@@ -288,7 +288,7 @@ Reload:
                     ' CStr of a script result can be Nothing. Normalising it here keeps the
                     ' Contains calls below from throwing.
                     If strImageURL Is Nothing Then
-                        strImageURL = System.String.Empty
+                        strImageURL = String.Empty
                     End If
 
                     Trace.TraceInformation("Image URL: " & strImageURL)
@@ -309,14 +309,14 @@ Reload:
                     If cboSavedFilename.SelectedItem.ToString = "Defined" Then
                         ' The pin ID is embedded in the SQL with single quotes doubled. For
                         ' example, O'Neil becomes 'O''Neil'.
-                        strSavedFilename = DBFormatFromSQL(DBGetValue(StringTable.CachedText278(), "ID", "SELECT * FROM tblJobs WHERE ID='" & Replace(CStr(arrIDs(intLoops)), "'", "''") & "'", System.String.Empty))
+                        strSavedFilename = DBFormatFromSQL(DBGetValue(StringTable.CachedText278(), "ID", "SELECT * FROM tblJobs WHERE ID='" & Replace(CStr(arrIDs(intLoops)), "'", "''") & "'", String.Empty))
                         strSavedFilename = GetQueryStringValue(strSavedFilename, "FilenameDefinition")
                         strSavedFilename = strDestinationFolder & "\" & strSavedFilename & Path.GetExtension(strImageURL)
                     Else
                         ' Index 0 names files by position (1-based), 1 by pin ID, 2 by page title
                         ' and 3 by board name.
                         If cboSavedFilename.SelectedIndex = 0 Then
-                            strSavedFilename = strDestinationFolder & "\" & CStr(intLoops + 1) & Path.GetExtension(strImageURL)
+                            strSavedFilename = strDestinationFolder & "\" & intLoops + 1 & Path.GetExtension(strImageURL)
                         ElseIf cboSavedFilename.SelectedIndex = 1 Then
                             strSavedFilename = strDestinationFolder & "\" & arrIDs(intLoops).ToString & Path.GetExtension(strImageURL)
                         ElseIf cboSavedFilename.SelectedIndex = 2 Then
@@ -375,7 +375,7 @@ Reload:
                     Trace.TraceInformation("Radio button import: " & My.Settings.radUsePrimaryDownloadMethod)
                     Trace.TraceInformation("Radio button import: " & My.Settings.radUseAlternateDownloadMethod)
 
-                    Dim strResult As String = System.String.Empty
+                    Dim strResult As String = String.Empty
                     ' The page script is started first, and after a 300 ms pause its result
                     ' variable is read back into strResult.
                     If My.Settings.radUsePrimaryDownloadMethod Then
@@ -384,7 +384,7 @@ Reload:
                         ' the previous pin cannot end the wait below early, and one that arrives
                         ' within the pause is kept.
                         blnGlobal_DownloadCompleted = False
-                        strGlobal_BlobPath = System.String.Empty
+                        strGlobal_BlobPath = String.Empty
                         strResult = CStr(webView1.EvalScript("bridedorDownload()", False))
                         WaitMilliseconds(300)
                         strResult = CStr(webView1.EvalScript("return bridedorDownloadPath;", False))
@@ -415,13 +415,13 @@ Reload:
 
                         ' The completion can arrive without a file on disk. If a blob address was
                         ' reported, it is saved to the target path here.
-                        If File.Exists(strSavedFilename) = False And strGlobal_BlobPath <> System.String.Empty Then
+                        If File.Exists(strSavedFilename) = False And strGlobal_BlobPath <> String.Empty Then
                             Trace.TraceInformation("Downloading file from blob.")
                             Trace.TraceInformation("Blob path: " & strGlobal_BlobPath)
 
                             webView1.Download(strGlobal_BlobPath, strSavedFilename)
                         End If
-                    ElseIf strImageURL.ToString.StartsWith("data") Then
+                    ElseIf strImageURL.StartsWith("data") Then
                         Trace.TraceInformation("Image is still in data format and xhr pull hasn't worked, skipping (data format not yet supported)")
 
                         blnSkip = True
@@ -518,14 +518,14 @@ NextPin:
                 ' value. Any other entry is blanked, and DownloadPins treats a blank entry as a
                 ' pin to skip.
                 If arrIDs(intLoops).ToString.Split(",").Length <> 4 Then
-                    arrIDs(intLoops) = System.String.Empty
+                    arrIDs(intLoops) = String.Empty
 
                     Continue For
                 End If
 
 
                 If chkSortResultsByRepins.Checked Then
-                    Me.NProgressBar1.Properties.Text = "Fetching pin " & CStr(intLoops + 1) & " of " & CStr(intItems)
+                    Me.NProgressBar1.Properties.Text = "Fetching pin " & intLoops + 1 & " of " & intItems
                     Application.DoEvents()
 
                     Dim repins As Integer
@@ -553,11 +553,11 @@ Reload:
                             webView1.LoadUrl("about:blank").WaitOne()
 
                             ' Then to item page
-                            webView1.LoadUrl("https://www.pinterest.com/" & "pin/" & arrIDs(intLoops).ToString.Split(",")(0).ToString)
-                            Trace.TraceInformation("https://www.pinterest.com/" & "pin/" & arrIDs(intLoops).ToString.Split(",")(0).ToString)
+                            webView1.LoadUrl("https://www.pinterest.com/pin/" & arrIDs(intLoops).ToString.Split(",")(0))
+                            Trace.TraceInformation("https://www.pinterest.com/pin/" & arrIDs(intLoops).ToString.Split(",")(0))
 
                             currentTime = Now()
-                            Do Until blnStopped Or TextExists("property=""og:video", True, System.String.Empty, Nothing) = True
+                            Do Until blnStopped Or TextExists("property=""og:video", True, String.Empty, Nothing) = True
                                 Application.DoEvents()
                                 System.Threading.Thread.Sleep(10)
 
@@ -567,9 +567,9 @@ Reload:
                                     GoTo NextPin
                                 End If
 
-                                If TextExists("Created by <a href=""/" & arrIDs(intLoops).ToString.Split(",")(0).ToString & "/"" class=""userLinkWrapper"" data-component-type=""8"">", True, System.String.Empty, Nothing) Then
+                                If TextExists("Created by <a href=""/" & arrIDs(intLoops).ToString.Split(",")(0) & "/"" class=""userLinkWrapper"" data-component-type=""8"">", True, String.Empty, Nothing) Then
                                     Exit Do
-                                ElseIf TextExists("We think you'll like:", False, System.String.Empty, Nothing) Then
+                                ElseIf TextExists("We think you'll like:", False, String.Empty, Nothing) Then
                                     Trace.TraceInformation("Pin owner doesn't exist anymore.")
                                     blnSkip = True
                                     GoTo NextPin
@@ -593,12 +593,12 @@ Reload:
                     Try
                         ' The entry is rebuilt with the same four-field layout. For example,
                         ' "123,0,0,x" becomes "123,0,57,x" when 57 is returned.
-                        arrIDs(intLoops) = arrIDs(intLoops).ToString.Split(",")(0) & "," & CStr(repins) & "," & CStr(likes) & "," & arrIDs(intLoops).ToString.Split(",")(3)
+                        arrIDs(intLoops) = arrIDs(intLoops).ToString.Split(",")(0) & "," & repins & "," & likes & "," & arrIDs(intLoops).ToString.Split(",")(3)
                     Catch ex As Exception
                         Trace.TraceInformation("There has been an error: " & ex.Message)
 
                         ' Set to skip as the start values are lost and likely can't be recovered
-                        arrIDs(intLoops) = System.String.Empty
+                        arrIDs(intLoops) = String.Empty
                     End Try
                 End If
 
@@ -611,7 +611,7 @@ Reload:
 
                 ' Any unexpected error blanks the entry, which turns it into a skipped pin for
                 ' DownloadPins.
-                arrIDs(intLoops) = System.String.Empty
+                arrIDs(intLoops) = String.Empty
             End Try
 
 NextPin:
@@ -623,17 +623,16 @@ NextPin:
     ' Modified version of GetLikes, this version returns the number of likes so that it can be used
     ' in collaboration with the arrIDs item to link the likes with the item in question
     Private Function GetPinLikes() As Integer
-        Dim strLikes As String = System.String.Empty
-        strLikes = webView1.EvalScript("document.getElementsByClassName('PinMetaLikes pinMetaLikesAtLeft').item(0).text", False)
+        Dim strLikes As String = webView1.EvalScript("document.getElementsByClassName('PinMetaLikes pinMetaLikesAtLeft').item(0).text", False)
 
         strLikes = LCase(strLikes)
 
-        strLikes = Replace(strLikes, " others", System.String.Empty)
+        strLikes = Replace(strLikes, " others", String.Empty)
 
-        strLikes = Replace(strLikes, " other likes this", System.String.Empty)
+        strLikes = Replace(strLikes, " other likes this", String.Empty)
 
-        strLikes = Replace(strLikes, ",", System.String.Empty)
-        strLikes = Replace(strLikes, ".", System.String.Empty)
+        strLikes = Replace(strLikes, ",", String.Empty)
+        strLikes = Replace(strLikes, ".", String.Empty)
         strLikes = Replace(strLikes, ".", " thousand")
 
         strLikes = Replace(strLikes, "1 like", "1")
@@ -664,7 +663,7 @@ NextPin:
 
             Application.DoEvents()
 
-            If arrIDs(c).ToString = System.String.Empty Then Continue For
+            If arrIDs(c).ToString = String.Empty Then Continue For
             strFields = arrIDs(c).ToString.Split(",")
 
             ' Val gives 0 for a missing count.

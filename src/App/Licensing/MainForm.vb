@@ -236,7 +236,7 @@ Partial Public Class MainForm
             ' VB's Or does not short-circuit, so every one of these page checks runs on each pass.
             blnLoadingPopup = TextExists("js signupPage notification", True, StringTable.CachedText86(), Nothing) Or
                               TextExists("Join everyone who’s pinning for ideas.", False, StringTable.CachedText86(), Nothing) Or
-                              CStr(webView1.EvalScript("document.body.innerHTML")) = System.String.Empty Or
+                              CStr(webView1.EvalScript("document.body.innerHTML")) = String.Empty Or
                               TextExists("relationship compField", False, StringTable.CachedText86(), Nothing) Or
                               TextExists("_asc search base", False, StringTable.CachedText86(), Nothing) Or
                               (TextExists("id main desktop foundContent Default ui_nerd", False, StringTable.CachedText86(), Nothing) And TextExists("search", False, StringTable.CachedText86(), Nothing)) Or
