@@ -12,54 +12,54 @@ Module modDatabase
     'Returns the number of records in a given table
     Public Function DBEntryCount(ByVal strTable As String, ByVal strCountColumn As String, ByVal strWhereClause As String) As Integer
         Dim strQueryString As String = "SELECT COUNT(" & strCountColumn & ") FROM " & strTable & StringTable.CachedText58() & strWhereClause
-        Dim strN As SQLiteCommand = conn.CreateCommand
-        Dim strReader As SQLiteDataReader
+        Dim objCommand As SQLiteCommand = conn.CreateCommand
+        Dim objReader As SQLiteDataReader
 
-        strN.CommandText = strQueryString
-        strReader = strN.ExecuteReader
+        objCommand.CommandText = strQueryString
+        objReader = objCommand.ExecuteReader
 
-        While strReader.Read
-            DBEntryCount = strReader.Item(0)
+        While objReader.Read
+            DBEntryCount = objReader.Item(0)
         End While
 
-        strReader.Close()
-        strReader = Nothing
-        strN.Dispose()
-        strN = Nothing
+        objReader.Close()
+        objReader = Nothing
+        objCommand.Dispose()
+        objCommand = Nothing
     End Function
 
     'Fills a given list box with records from a sql query
     Public Sub DBFillListbox(ByVal lst As NListBox, ByVal strTable As String, ByVal strColumns As String, ByVal strWhereClause As String, Optional ByVal blnTag As Boolean = False)
         Dim strQueryString As String = "SELECT " & strColumns & " FROM " & strTable
         strQueryString = strQueryString & StringTable.CachedText58() & strWhereClause
-        Dim strN As SQLiteCommand = conn.CreateCommand
-        Dim strReader As SQLiteDataReader
+        Dim objCommand As SQLiteCommand = conn.CreateCommand
+        Dim objReader As SQLiteDataReader
 
-        strN.CommandText = strQueryString
-        strReader = strN.ExecuteReader
+        objCommand.CommandText = strQueryString
+        objReader = objCommand.ExecuteReader
 
         lst.Items.Clear()
 
-        While strReader.Read
-            If (strReader.Item(0) <> StringTable.CachedText86()) Then
-                lst.Items.Add(DBFormatFromSQL(strReader.Item(0)))
+        While objReader.Read
+            If (objReader.Item(0) <> StringTable.CachedText86()) Then
+                lst.Items.Add(DBFormatFromSQL(objReader.Item(0)))
                 If (blnTag = True) Then
-                    lst.Items(DBFormatFromSQL(strReader.Item(0))).Tag = strReader.Item(1)
+                    lst.Items(DBFormatFromSQL(objReader.Item(0))).Tag = objReader.Item(1)
                 End If
             End If
         End While
 
-        strN.Dispose()
-        strN = Nothing
-        strReader.Close()
-        strReader = Nothing
+        objCommand.Dispose()
+        objCommand = Nothing
+        objReader.Close()
+        objReader = Nothing
     End Sub
 
     'Fills a listbox from a delimited text file
     Public Sub FillListBoxFromFile(ByVal strFile As String, ByVal lst As NListBox, Optional ByVal strDelimiter As String = "", Optional ByVal intArrPos As Integer = 0, Optional ByVal blnClearListFirst As Boolean = False, Optional ByVal blnEncrypted As Boolean = False)
 
         Dim strCurrentLineArray() As String
-        Dim strValueToaddToltist As String
+        Dim strValueToAddToList As String
 
         System.Windows.Forms.Application.UseWaitCursor = True
 
@@ -71,8 +71,8 @@ Module modDatabase
             System.IO.File.CreateText(strFile).Close()
         End If
 
-        Dim strFileReader As New System.IO.StreamReader(strFile)
-        Dim strLineOfText As String = strFileReader.ReadLine()
+        Dim objStreamReader As New System.IO.StreamReader(strFile)
+        Dim strLineOfText As String = objStreamReader.ReadLine()
 
         Do While Not strLineOfText Is Nothing
             strLineOfText = strLineOfText.Trim
@@ -81,22 +81,22 @@ Module modDatabase
                 If strDelimiter <> StringTable.CachedText86() Then
                     'use the delimiter to find the correct string within the line and add it to the list
                     strCurrentLineArray = strLineOfText.Split(strDelimiter)
-                    strValueToaddToltist = strCurrentLineArray(intArrPos)
+                    strValueToAddToList = strCurrentLineArray(intArrPos)
                 Else
-                    strValueToaddToltist = strLineOfText
+                    strValueToAddToList = strLineOfText
                 End If
 
-                If (lst.Items.IndexOf(strValueToaddToltist) = -1) Then
-                    lst.Items.Add(strValueToaddToltist)
+                If (lst.Items.IndexOf(strValueToAddToList) = -1) Then
+                    lst.Items.Add(strValueToAddToList)
                 End If
             End If
-            strLineOfText = strFileReader.ReadLine()
+            strLineOfText = objStreamReader.ReadLine()
         Loop
 
         lst.SelectedIndex = -1
 
-        strFileReader.Close()
-        strFileReader = Nothing
+        objStreamReader.Close()
+        objStreamReader = Nothing
         System.Windows.Forms.Application.UseWaitCursor = False
     End Sub
 
@@ -112,19 +112,19 @@ Module modDatabase
         If Not blnDontUseValues Then
             strQueryString = strQueryString & C_dBp
         End If
-        Dim strCommand As SQLiteCommand = conn.CreateCommand
-        strCommand.CommandText = strQueryString
+        Dim objCommand As SQLiteCommand = conn.CreateCommand
+        objCommand.CommandText = strQueryString
 
         If Not strParameter1 Is Nothing Then
-            strCommand.Parameters.AddWithValue(gC_At1, strParameter1)
+            objCommand.Parameters.AddWithValue(gC_At1, strParameter1)
         End If
         If Not strParameter2 Is Nothing Then
-            strCommand.Parameters.AddWithValue(gC_At2, strParameter2)
+            objCommand.Parameters.AddWithValue(gC_At2, strParameter2)
         End If
 
-        strCommand.ExecuteNonQuery()
-        strCommand.Dispose()
-        strCommand = Nothing
+        objCommand.ExecuteNonQuery()
+        objCommand.Dispose()
+        objCommand = Nothing
     End Sub
 
     'Update database record
@@ -138,32 +138,32 @@ Module modDatabase
         Next
         strQueryString = strQueryString & StringTable.CachedText58() & strWhereClause
 
-        Dim strCommand As SQLiteCommand = conn.CreateCommand
+        Dim objCommand As SQLiteCommand = conn.CreateCommand
 
         If Not strParameter1 Is Nothing Then
             strQueryString = Replace(strQueryString, gC_At1BREAK, gC_At1)
-            strCommand.Parameters.AddWithValue(gC_At1, strParameter1)
+            objCommand.Parameters.AddWithValue(gC_At1, strParameter1)
         End If
 
         If Not strParameter2 Is Nothing Then
             strQueryString = Replace(strQueryString, gC_At2BREAK, gC_At2)
-            strCommand.Parameters.AddWithValue(gC_At2, strParameter2)
+            objCommand.Parameters.AddWithValue(gC_At2, strParameter2)
         End If
-        strCommand.CommandText = strQueryString
+        objCommand.CommandText = strQueryString
 
-        strCommand.ExecuteNonQuery()
-        strCommand.Dispose()
-        strCommand = Nothing
+        objCommand.ExecuteNonQuery()
+        objCommand.Dispose()
+        objCommand = Nothing
     End Sub
 
     'Delete a database record or records
     Public Sub DBDelete(ByVal strTable As String, ByVal strWhereClause As String)
         Dim strQueryString As String = "DELETE FROM " & strTable
         strQueryString = strQueryString & StringTable.CachedText58() & strWhereClause
-        Dim strCommand As SQLiteCommand = conn.CreateCommand
-        strCommand.CommandText = strQueryString
-        strCommand.ExecuteNonQuery()
-        strCommand.Dispose()
+        Dim objCommand As SQLiteCommand = conn.CreateCommand
+        objCommand.CommandText = strQueryString
+        objCommand.ExecuteNonQuery()
+        objCommand.Dispose()
     End Sub
 
     'Used to format a string before adding it to the database.
@@ -186,50 +186,50 @@ Module modDatabase
     Public Function DBGetValue(ByVal strTable As String, ByVal strColumn As String, ByVal strWhereClause As String, Optional ByVal strDefaultValue As String = "") As String
         Dim strQueryString As String = "SELECT " & strColumn & " FROM " & strTable & StringTable.CachedText58() & strWhereClause
         Dim strReturn As String = strDefaultValue
-        Dim strCommand As SQLiteCommand = conn.CreateCommand
-        strCommand.CommandText = strQueryString
-        Dim strReader As SQLiteDataReader = strCommand.ExecuteReader
+        Dim objCommand As SQLiteCommand = conn.CreateCommand
+        objCommand.CommandText = strQueryString
+        Dim objReader As SQLiteDataReader = objCommand.ExecuteReader
 
-        While strReader.Read
-            If TypeOf (strReader.Item(0)) Is DBNull Then
+        While objReader.Read
+            If TypeOf (objReader.Item(0)) Is DBNull Then
                 strReturn = strDefaultValue
             Else
-                strReturn = DBFormatFromSQL(strReader.Item(0))
+                strReturn = DBFormatFromSQL(objReader.Item(0))
             End If
         End While
 
         DBGetValue = strReturn
-        strCommand.Dispose()
-        strReader.Close()
-        strReader = Nothing
-        strCommand = Nothing
+        objCommand.Dispose()
+        objReader.Close()
+        objReader = Nothing
+        objCommand = Nothing
     End Function
 
     'Fill a combo box with records from the database
     Public Sub DBFillCombobox(ByVal cbo As NComboBox, ByVal strTable As String, ByVal strColumns As String, ByVal strWhereClause As String, ByVal blnTag As Boolean)
         Dim strQueryString As String = "SELECT " & strColumns & " FROM " & strTable
         strQueryString = strQueryString & StringTable.CachedText58() & strWhereClause
-        Dim strN As SQLiteCommand = conn.CreateCommand
-        Dim strReader As SQLiteDataReader
+        Dim objCommand As SQLiteCommand = conn.CreateCommand
+        Dim objReader As SQLiteDataReader
 
-        strN.CommandText = strQueryString
-        strReader = strN.ExecuteReader
+        objCommand.CommandText = strQueryString
+        objReader = objCommand.ExecuteReader
 
         cbo.Items.Clear()
 
-        While strReader.Read
-            If (strReader.Item(0) <> StringTable.CachedText86()) Then
-                cbo.Items.Add(DBFormatFromSQL(strReader.Item(0)))
+        While objReader.Read
+            If (objReader.Item(0) <> StringTable.CachedText86()) Then
+                cbo.Items.Add(DBFormatFromSQL(objReader.Item(0)))
                 If (blnTag = True) Then
-                    cbo.Items(DBFormatFromSQL(strReader.Item(0))).Tag = strReader.Item(1)
+                    cbo.Items(DBFormatFromSQL(objReader.Item(0))).Tag = objReader.Item(1)
                 End If
             End If
         End While
 
-        strN.Dispose()
-        strN = Nothing
-        strReader.Close()
-        strReader = Nothing
+        objCommand.Dispose()
+        objCommand = Nothing
+        objReader.Close()
+        objReader = Nothing
     End Sub
 
     'Saves the combobox items to the database
@@ -265,29 +265,29 @@ Module modDatabase
         Dim strQueryString As String = "SELECT " & strColumns & " FROM " & strTable
         strQueryString = strQueryString & StringTable.CachedText58() & strWhereClause
         strQueryString = strQueryString & StringTable.CachedText58() & strOrderByClause
-        Dim strN As SQLiteCommand = conn.CreateCommand
-        Dim strReader As SQLiteDataReader
+        Dim objCommand As SQLiteCommand = conn.CreateCommand
+        Dim objReader As SQLiteDataReader
 
-        strN.CommandText = strQueryString
-        strReader = strN.ExecuteReader
+        objCommand.CommandText = strQueryString
+        objReader = objCommand.ExecuteReader
 
         lst.Items.Clear()
 
-        While strReader.Read
-            Dim aListItem As New ListViewItem(DBFormatFromSQL(strReader.Item(0).ToString))
-            aListItem.Name = strReader.Item(0).ToString
+        While objReader.Read
+            Dim aListItem As New ListViewItem(DBFormatFromSQL(objReader.Item(0).ToString))
+            aListItem.Name = objReader.Item(0).ToString
 
             For i As Integer = 1 To intColumnCount - 1
-                aListItem.SubItems.Add(strReader.Item(i).ToString)
+                aListItem.SubItems.Add(objReader.Item(i).ToString)
             Next
 
             lst.Items.Add(aListItem)
         End While
 
-        strN.Dispose()
-        strN = Nothing
-        strReader.Close()
-        strReader = Nothing
+        objCommand.Dispose()
+        objCommand = Nothing
+        objReader.Close()
+        objReader = Nothing
     End Sub
 
     'Saves the listbox items to the database
@@ -317,26 +317,26 @@ Module modDatabase
     Public Function DBFillArrayList(ByVal strTable As String, ByVal strColumn As String, ByVal strWhereClause As String) As ArrayList
         DBFillArrayList = New ArrayList
         Dim strQueryString As String = "SELECT " & strColumn & " FROM " & strTable & StringTable.CachedText58() & strWhereClause
-        Dim strN As SQLiteCommand = conn.CreateCommand
-        Dim strReader As SQLiteDataReader
+        Dim objCommand As SQLiteCommand = conn.CreateCommand
+        Dim objReader As SQLiteDataReader
         Dim strArrayListItem As String
 
-        strN.CommandText = strQueryString
-        strReader = strN.ExecuteReader
+        objCommand.CommandText = strQueryString
+        objReader = objCommand.ExecuteReader
 
-        While strReader.Read
-            strArrayListItem = strReader.Item(0)
-            If strReader.FieldCount > 1 Then
+        While objReader.Read
+            strArrayListItem = objReader.Item(0)
+            If objReader.FieldCount > 1 Then
                 'Theres more than 1 filed in the query, join it together
-                strArrayListItem = strArrayListItem & StringTable.CachedText25() & strReader.Item(1)
+                strArrayListItem = strArrayListItem & StringTable.CachedText25() & objReader.Item(1)
             End If
             DBFillArrayList.Add(strArrayListItem)
         End While
 
-        strReader.Close()
-        strReader = Nothing
-        strN.Dispose()
-        strN = Nothing
+        objReader.Close()
+        objReader = Nothing
+        objCommand.Dispose()
+        objCommand = Nothing
     End Function
 
     'This routine was created to update app database information prior to release versions
@@ -377,37 +377,37 @@ Module modDatabase
 
     'A general purpose command for NonQuery routings that aren't updates inserts or connects
     Public Sub DBGeneralNonQuery(ByVal strQueryString As String)
-        Dim strCommand As SQLiteCommand = conn.CreateCommand
-        strCommand.CommandText = strQueryString
-        strCommand.ExecuteNonQuery()
-        strCommand.Dispose()
+        Dim objCommand As SQLiteCommand = conn.CreateCommand
+        objCommand.CommandText = strQueryString
+        objCommand.ExecuteNonQuery()
+        objCommand.Dispose()
     End Sub
 
     'Find out the version of the database
     Public Function DBGetVersion() As Integer
         Dim intID As Integer = 0
-        Dim strCommand As SQLiteCommand = conn.CreateCommand
-        strCommand.CommandText = C_gettablecountSQL
-        Dim strReader As SQLiteDataReader = strCommand.ExecuteReader
+        Dim objCommand As SQLiteCommand = conn.CreateCommand
+        objCommand.CommandText = C_gettablecountSQL
+        Dim objReader As SQLiteDataReader = objCommand.ExecuteReader
 
-        While strReader.Read
-            intID = strReader.Item(0)
+        While objReader.Read
+            intID = objReader.Item(0)
         End While
 
-        strCommand.Dispose()
-        strCommand = Nothing
-        strReader.Close()
-        strReader = Nothing
+        objCommand.Dispose()
+        objCommand = Nothing
+        objReader.Close()
+        objReader = Nothing
 
         DBGetVersion = intID
     End Function
 
     ' Set the database version
     Public Sub DBSetVersion(ByVal intNewVersion As Integer)
-        Dim strCommand As SQLiteCommand = conn.CreateCommand
-        strCommand.CommandText = C_settablecountSQL & intNewVersion
-        strCommand.ExecuteNonQuery()
-        strCommand.Dispose()
+        Dim objCommand As SQLiteCommand = conn.CreateCommand
+        objCommand.CommandText = C_settablecountSQL & intNewVersion
+        objCommand.ExecuteNonQuery()
+        objCommand.Dispose()
     End Sub
 
 End Module
