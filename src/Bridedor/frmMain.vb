@@ -12,7 +12,7 @@ Public Class frmMain
     Dim intSuccessiveNoNewIDsFound As Integer
     Dim strPrevGatheredID As String
     Dim arrIDs As New ArrayList 'This ArrayList will contain retrieved IDs
-    Dim w As SendKeys.WINFOCUS
+    Dim _windowFocus As SendKeys.WINFOCUS
 
     Private blnStopGathering As Boolean
 
@@ -622,7 +622,7 @@ Public Class frmMain
                 ' care of some of this, it doesn't add up quite right.
                 'So we add 1 to the delay to correctly display it.
 
-                Dim xxtmp As Integer = lngTimeDelay + 1
+                Dim intPreviousCountDown As Integer = lngTimeDelay + 1
 
                 Dim dtStartDelay As DateTime = Now
 
@@ -634,30 +634,30 @@ Public Class frmMain
 
                     intTimeLeft = lngTimeDelay - DateDiff("s", dtStartDelay, Now)
 
-                    ' xxtmp starts one above the delay so the first pass always draws, and later
-                    ' passes redraw only when the second changes. For example, 125 seconds left
+                    ' intPreviousCountDown starts one above the delay so the first pass always draws, and
+                    ' later passes redraw only when the second changes. For example, 125 seconds left
                     ' shows as "02:05".
-                    If intTimeLeft <> xxtmp Then
+                    If intTimeLeft <> intPreviousCountDown Then
                         'add a 0 in the front of minutes/seconds if an digit
-                        Dim strMinutes As Integer = Fix((intTimeLeft / 60))
-                        Dim strHours As Integer = Fix((strMinutes / 60))
-                        Dim strSeconds As String
-                        If strMinutes < 10 Then
-                            strSeconds = "0" & strMinutes
+                        Dim intMinutes As Integer = Fix(intTimeLeft / 60)
+                        Dim intHours As Integer = Fix(intMinutes / 60)
+                        Dim strMinutesText As String
+                        If intMinutes < 10 Then
+                            strMinutesText = "0" & intMinutes
                         Else
-                            strSeconds = strMinutes Mod 60
+                            strMinutesText = intMinutes Mod 60
                         End If
-                        Dim strMillis As String
-                        If strMinutes = 0 Then
-                            strMillis = intTimeLeft
+                        Dim strSecondsText As String
+                        If intMinutes = 0 Then
+                            strSecondsText = intTimeLeft
                         Else
-                            strMillis = intTimeLeft Mod 60
+                            strSecondsText = intTimeLeft Mod 60
                         End If
-                        If Len(strMillis) = 1 Then strMillis = "0" & strMillis
+                        If Len(strSecondsText) = 1 Then strSecondsText = "0" & strSecondsText
 
-                        prog.Properties.Text = strBaseInfoText & "" & IIf(strHours = 0, "", strHours & ":") & strSeconds & ":" & strMillis & ""
+                        prog.Properties.Text = strBaseInfoText & "" & IIf(intHours = 0, "", intHours & ":") & strMinutesText & ":" & strSecondsText & ""
                         Application.DoEvents()
-                        xxtmp = intTimeLeft
+                        intPreviousCountDown = intTimeLeft
 
                     End If
 

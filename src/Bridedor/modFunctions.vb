@@ -92,27 +92,27 @@ Module modFunctions
 
     Public Sub TakeScreenshotPrivate(ByVal strFilename As String)
 
-        Dim gibSo As Rectangle = Screen.PrimaryScreen.Bounds
+        Dim rctScreen As Rectangle = Screen.PrimaryScreen.Bounds
         ' The primary screen always starts at 0,0, so Right and Bottom equal its width and height.
         ' Other monitors are not captured.
-        Dim objBitmap As New Bitmap(gibSo.Right, gibSo.Bottom)
+        Dim objBitmap As New Bitmap(rctScreen.Right, rctScreen.Bottom)
         Dim imgFormat = Imaging.ImageFormat.Jpeg
 
-        Dim dg1 As Graphics = Graphics.FromImage(objBitmap)
-        Dim dc2 As IntPtr
-        Dim sdc As Integer
+        Dim objGraphics As Graphics = Graphics.FromImage(objBitmap)
+        Dim hdcBitmap As IntPtr
+        Dim hdcScreen As Integer
 
-        sdc = GetDC(0)
+        hdcScreen = GetDC(0)
         ' Both device contexts must be released, and the Graphics object cannot be used again
         ' until ReleaseHdc is called.
-        dc2 = dg1.GetHdc
+        hdcBitmap = objGraphics.GetHdc
 
-        BitBlt(dc2.ToInt32, 0, 0, gibSo.Right, gibSo.Bottom, sdc, 0, 0,
+        BitBlt(hdcBitmap.ToInt32, 0, 0, rctScreen.Right, rctScreen.Bottom, hdcScreen, 0, 0,
                &HCC0020) ' SRCCOPY = &HCC0020 - Copies a source rectangle into a destination rectangle
-        dg1.ReleaseHdc(dc2)
-        dg1.Dispose()
+        objGraphics.ReleaseHdc(hdcBitmap)
+        objGraphics.Dispose()
 
-        ReleaseDC(0, sdc)
+        ReleaseDC(0, hdcScreen)
 
         Dim imgFormatStr = imgFormat.ToString.ToLower
 
@@ -451,7 +451,7 @@ Module modFunctions
         Dim intPreviousCountDown As Integer
         Dim intHours As Integer
         Dim intMinutes As Integer
-        Dim strHoursText As String
+        Dim strSecondsText As String
         Dim strMinutesText As String
         Dim blnOverrule As Boolean
 
@@ -498,15 +498,15 @@ Module modFunctions
                         End If
                         ' Convert the seconds into text.
                         If intMinutes = 0 Then
-                            strHoursText = CStr(intCurrentCountDown)
+                            strSecondsText = CStr(intCurrentCountDown)
                         Else
-                            strHoursText = CStr(intCurrentCountDown Mod 60)
+                            strSecondsText = CStr(intCurrentCountDown Mod 60)
                         End If
-                        If Len(strHoursText) = 1 Then
-                            strHoursText = StringTable.CachedText244() & strHoursText
+                        If Len(strSecondsText) = 1 Then
+                            strSecondsText = StringTable.CachedText244() & strSecondsText
                         End If
                         ' Display the text.
-                        lblProgress.Text = strBaseInfoText & StringTable.CachedText86() & IIf(intHours = 0, StringTable.CachedText86(), intHours & StringTable.CachedText25()) & strMinutesText & StringTable.CachedText25() & strHoursText & StringTable.CachedText86()
+                        lblProgress.Text = strBaseInfoText & StringTable.CachedText86() & IIf(intHours = 0, StringTable.CachedText86(), intHours & StringTable.CachedText25()) & strMinutesText & StringTable.CachedText25() & strSecondsText & StringTable.CachedText86()
                         Application.DoEvents()
 
                         ' Store this value.
