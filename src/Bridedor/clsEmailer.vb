@@ -99,7 +99,7 @@ Public Class clsEmailer
             End Using
         Catch ex As Exception
             'Returna n error message if there was a problem.
-            Return ex.Message.ToString
+            Return ex.Message
         End Try
     End Function
 
@@ -111,15 +111,13 @@ Public Class clsEmailer
     ''' <history revision="1.0.0.1">Code clean up.</history>
     Public Shared Function ValidateEmailAddress(ByVal emailAddress As String) As Boolean
         Try
-            Dim EmailAddressString As String = emailAddress
-
             '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
             'Email Address Check
             ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
 
             Dim EmailAddressPattern As New System.Text.RegularExpressions.Regex("\w+@[a-zA-Z0-9_-]+?\.[a-zA-Z]{2,3}")
 
-            If EmailAddressPattern.IsMatch(EmailAddressString) Then
+            If EmailAddressPattern.IsMatch(emailAddress) Then
                 Return True
             Else
                 Return False
