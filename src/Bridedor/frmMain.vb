@@ -677,7 +677,7 @@ Public Class frmMain
     ''' e.Argument is a string array whose first element names the job. "GetHTMLDoc" takes a URL in
     ''' element 1. "DownloadFile" takes a URL and a target path in elements 1 and 2.
     ''' </summary>
-    Private Sub BackgroundWorker1_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bwGeneral.DoWork
+    Private Sub bwGeneral_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bwGeneral.DoWork
         If e.Argument(0) = "GenerateErrorReport" Then
             ' The old session files are deleted first, so the existence check below reflects only
             ' this attempt.

@@ -1,4 +1,4 @@
-#Region "Usings"
+#Region "Imports"
 
 Imports System.IO
 Imports System.Net
