@@ -1005,8 +1005,6 @@ Public Class frmMain
                     ' second wait gives it time to do so before the links are read again.
                     webBrowser1.Window.ScrollTo(0, 99999999)
 
-                    Dim tmr As DateTime = Now
-
                     WaitSeconds(3)
                     CheckPaused()
 

@@ -353,7 +353,6 @@ Again:
     Private Sub btnCheckUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCheckUpdate.Click
         strCurrentProcess = "Checking"
         Dim Update_Available As Boolean
-        Dim newVers As Boolean
         Dim sNewVer As String
         Dim sVer As String
         Label1.Text = "Checking for updates"
